@@ -1,0 +1,4 @@
+Partial Class FormSetup
+    Inherits System.Windows.Forms.Form
+
+End Class

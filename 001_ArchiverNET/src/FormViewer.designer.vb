@@ -1,0 +1,56 @@
+Partial Class FormViewer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Page1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Page2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Page3 As System.Windows.Forms.PictureBox
+    Friend WithEvents Page4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Page5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBoxThumbnails As System.Windows.Forms.GroupBox
+    Friend WithEvents TextUtility As System.Windows.Forms.TextBox
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents marker2 As System.Windows.Forms.Label
+    Friend WithEvents VScrollBar3 As System.Windows.Forms.VScrollBar
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ButtonCloseThumbs As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents OpenFileDialog5 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog3 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents LabelPage1 As System.Windows.Forms.Label
+    Friend WithEvents LabelPage2 As System.Windows.Forms.Label
+    Friend WithEvents LabelPage3 As System.Windows.Forms.Label
+    Friend WithEvents LabelPage4 As System.Windows.Forms.Label
+    Friend WithEvents LabelPage5 As System.Windows.Forms.Label
+    Friend WithEvents SaveFileDialog4 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents SaveFileDialog5 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents LabelNotes As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeepThisWindowOpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAsCurrentPageTIFFOrOtherFormatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PagesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAsAllPagesTIFFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAsRangeOfPagesTIFFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertToPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertCurrentPageToPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertAllPagesToPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertRangeOfPagesToPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ScanningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
