@@ -11,7 +11,7 @@ Module Modulemain
     Public pages_array(1) As String 'rearranged pages
 
     Sub main()
-
+        Application.Run(New FormPages)
     End Sub
 
 End Module

@@ -1,0 +1,185 @@
+Imports System.Runtime.InteropServices
+
+<Collection("forms")>
+Public Class FormPagesTests
+    Implements IDisposable
+
+    Structure imgdes
+        Dim ibuff, stx, sty, endx, endy, buffwidth, palette, colors, imgtype, bmh, hBitmap As Integer
+    End Structure
+    Structure TiffData
+        Dim ByteOrder, width, length, BitsPSample, comp, SamplesPPixel, PhotoInt, PlanarCfg, vbitcount As Integer
+    End Structure
+    Declare Function allocimage Lib "libtifftek2.so" (ByRef image As imgdes, ByVal wid As Integer, ByVal leng As Integer, ByVal bpp As Integer) As Integer
+    Declare Function zeroimage Lib "libtifftek2.so" (ByVal level As Integer, ByRef image As imgdes) As Integer
+    Declare Sub freeimage Lib "libtifftek2.so" (ByRef image As imgdes)
+    Declare Sub tiffsetxyresolution Lib "libtifftek2.so" (ByVal xres As Integer, ByVal yres As Integer, ByVal resunit As Integer)
+    Declare Function savetifpage Lib "libtifftek2.so" (ByVal filename As String, ByRef img As imgdes, ByVal cmp As Integer, ByVal page As Integer) As Integer
+    Declare Function tiffinfopagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef tdat As TiffData, ByVal page As Integer) As Integer
+    Declare Function tiffgetxyresolutionpagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef xres As Integer, ByRef yres As Integer, ByRef unit As Integer, ByVal page As Integer) As Integer
+    Declare Function tiffgetpageinfo Lib "libtifftek2.so" (ByVal filename As String, ByRef pages As Integer, ByRef arr As Integer, ByVal n As Integer) As Integer
+
+    ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "rtp" & Guid.NewGuid().ToString("N"))
+    ReadOnly source As String
+    ReadOnly form As New RearrangeTIFFPages.FormPages
+
+    ' Pages: 1-bit Group 4 80x120 at 200 dpi, 8-bit grey 100x60 at 150 dpi, 24-bit JPEG 120x90 at 300 dpi.
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+        source = Path.Combine(dir, "source.tif")
+        AddPage(80, 120, 1, 200, 84, -1)
+        AddPage(100, 60, 8, 150, 81, 0)
+        AddPage(120, 90, 24, 300, 87, 0)
+        Answer()
+        form.Show()
+        SetField(form, "cmd", source)
+        Invoke(form, "FormPages_Activated", form, EventArgs.Empty)
+    End Sub
+
+    Sub AddPage(w As Integer, h As Integer, bpp As Integer, dpi As Integer, cmp As Integer, page As Integer)
+        Dim img As imgdes
+        allocimage(img, w, h, bpp)
+        zeroimage(200, img)
+        tiffsetxyresolution(dpi, dpi, 2)
+        Assert.Equal(0, savetifpage(source, img, cmp, page))
+        freeimage(img)
+    End Sub
+
+    ' As a click on one entry does: the others are unselected without a preview.
+    Sub SelectOnly(index As Integer)
+        SetField(form, "loading", True)
+        ListBox.ClearSelected()
+        SetField(form, "loading", False)
+        ListBox.SelectedIndex = index
+    End Sub
+
+    Function List() As String
+        Return String.Join(",", ListBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+    End Function
+
+    ReadOnly Property ListBox As ListBox
+        Get
+            Return GetField(form, "ListBox2")
+        End Get
+    End Property
+
+    Function Info(file As String, page As Integer) As String
+        Dim t As TiffData, x, y, u As Integer
+        Assert.Equal(0, tiffinfopagebyindex(file, t, page))
+        tiffgetxyresolutionpagebyindex(file, x, y, u, page)
+        Return t.width & "x" & t.length & " " & t.vbitcount & "bit comp" & t.comp & " " & x & "x" & y & "dpi"
+    End Function
+
+    Function Pages(file As String) As Integer
+        Dim n, a As Integer
+        tiffgetpageinfo(file, n, a, 1)
+        Return n
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Sub T1_SelectingAFileListsItsPages()
+        Assert.Equal("1,2,3", List())
+        Assert.Equal(3, ListBox.SelectedItems.Count)
+    End Sub
+
+    <Fact>
+    Sub T2_PreviewShowsThePageAndZooms()
+        SelectOnly(1)
+        Dim box As PictureBox = GetField(form, "PictureBox1")
+        Assert.NotNull(box.Image)
+        Assert.Equal(box.Width, box.Image.Width)
+        Invoke(form, "LinkLabelZoom_LinkClicked", form, Nothing)
+        Assert.Equal(400, box.Width)
+        Assert.Equal(400, box.Image.Width)
+        Assert.Empty(Seen)
+    End Sub
+
+    <Fact>
+    Sub T3_T5_SaveWritesRotatedReorderedPagesKeepingCompressionAndResolution()
+        SelectOnly(0)
+        Click(form, "ClockwiseToolStripMenuItem_Click")
+        Click(form, "Button3_Click")                      ' 2,1,3
+        SelectOnly(0)
+        Click(form, "ButtonDelete_Click")                 ' 2 DEL,1,3
+        Dim output As String = Path.Combine(dir, "out.tif")
+        Answer(output & "|Save")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal(2, Pages(output))
+        Assert.Equal("120x80 1bit comp4 200x200dpi", Info(output, 0))
+        Assert.Equal("120x90 24bit comp7 300x300dpi", Info(output, 1))
+    End Sub
+
+    <Fact>
+    Sub T3_RotatedPageSwapsItsResolution()
+        Dim img As imgdes
+        allocimage(img, 50, 40, 8)
+        tiffsetxyresolution(100, 200, 2)
+        savetifpage(source, img, 81, -1)
+        freeimage(img)
+        SetField(form, "cmd", source)
+        Invoke(form, "FormPages_Activated", form, EventArgs.Empty)
+        SelectOnly(0)
+        Click(form, "CounterClockwiseToolStripMenuItem_Click")
+        Dim output As String = Path.Combine(dir, "out.tif")
+        Answer(output & "|Save")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal("40x50 8bit comp1 200x100dpi", Info(output, 0))
+    End Sub
+
+    <Fact>
+    Sub T4_MovesAndDeleteMarks()
+        SelectOnly(0)
+        Click(form, "Button3_Click")
+        Assert.Equal("2,1,3", List())
+        Click(form, "Button4_Click")
+        Assert.Equal("1,2,3", List())
+        SelectOnly(2)
+        Click(form, "Button4_Click")
+        SelectOnly(1)
+        Click(form, "ButtonDeleteSelected_Click")
+        Assert.Equal("1,3 DEL,2", List())
+        Click(form, "ButtonDelete_Click")
+        Assert.Equal("1,3,2", List())
+        SelectOnly(0)
+        Answer("?|OK")
+        Click(form, "Button1_Click_1")
+        Assert.Equal("3,2,1", List())
+        SelectOnly(2)
+        Answer("0|OK")
+        Click(form, "Button1_Click_1")
+        Assert.Equal("1,3,2", List())
+        Click(form, "ButtonSelectRefresh_Click")
+        Assert.Equal("1,2,3", List())
+    End Sub
+
+    <Fact>
+    Sub T5_SaveOverTheSourceGoesThroughATempFile()
+        Dim before As Integer = Directory.GetFiles(Path.GetTempPath()).Length
+        SelectOnly(2)
+        Click(form, "ButtonDelete_Click")
+        Answer("Save", "Yes")
+        Click(form, "ButtonOK_Click")
+        Assert.Contains("already exists", Seen(1))
+        Assert.Equal(2, Pages(source))
+        Assert.Equal("80x120 1bit comp4 200x200dpi", Info(source, 0))
+        Assert.Equal(before, Directory.GetFiles(Path.GetTempPath()).Length)
+    End Sub
+
+    <Fact>
+    Sub T6_HelpShowsTheSteps()
+        Answer("OK")
+        Click(form, "ButtonHelp_Click")
+        Assert.Contains("Select File", Seen(0))
+    End Sub
+
+    <Fact>
+    Sub ClosingWritesTheApplicationPath()
+        form.Close()
+        Assert.Equal(Application.ExecutablePath, RegistryValue("RearrangeTIFFPages", "ApplicationPath"))
+    End Sub
+End Class

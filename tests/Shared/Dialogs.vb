@@ -1,0 +1,105 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: answer the code's own modal dialogs and reach the forms' private members.
+''' </summary>
+Public Module Dialogs
+    Public ReadOnly Seen As New List(Of String)
+    Private answers As New Queue(Of String)
+    Private WithEvents answerer As New Timer With {.Interval = 500}
+    Private lastdialog As Form
+
+    ''' <summary>
+    ''' Queues answers for the next modal dialogs, one each: "Yes" clicks that button; "text|OK"
+    ''' first types text into the dialog's file name or input box.
+    ''' </summary>
+    Public Sub Answer(ParamArray replies() As String)
+        For Each r As String In replies
+            answers.Enqueue(r)
+        Next
+        Seen.Clear()
+        answerer.Start()
+    End Sub
+
+    Private Sub answerer_Tick(sender As Object, e As EventArgs) Handles answerer.Tick
+        Dim dialog As Form = Nothing
+        For Each f As Form In Application.OpenForms
+            If f.Modal Then dialog = f
+        Next
+        ' A dialog is answered once it has settled (Mono's file dialog fills its view meanwhile).
+        If dialog Is Nothing OrElse dialog IsNot lastdialog Then
+            lastdialog = dialog
+            Exit Sub
+        End If
+        lastdialog = Nothing
+        ' A dialog nobody expected is recorded and closed, so that no test hangs on it.
+        Dim reply() As String = If(answers.Count = 0, {"unexpected"}, answers.Dequeue().Split("|"c))
+        Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", Members)
+        Seen.Add(dialog.Text & ": " & If(message Is Nothing, "", message.GetValue(dialog) & " ") & String.Join(" ", Texts(dialog)))
+        Dim button As String = reply(reply.Length - 1)
+        If reply.Length > 1 Then
+            Dim box As Control = Find(dialog, Function(c) (TypeOf c Is TextBox Or c.GetType() Is GetType(ComboBox)) And c.Visible And c.Enabled, True)
+            box.Text = reply(0)
+        End If
+        Dim b As Button = Find(dialog, Function(c) TypeOf c Is Button And c.Text.Replace("&", "") = button, False)
+        If b Is Nothing Then
+            Seen(Seen.Count - 1) &= " (unexpected)"
+            dialog.Close()
+        Else
+            b.PerformClick()
+        End If
+    End Sub
+
+    Private Function Texts(c As Control) As List(Of String)
+        Dim l As New List(Of String)
+        For Each k As Control In c.Controls
+            If k.Text <> "" Then l.Add(k.Text)
+            l.AddRange(Texts(k))
+        Next
+        Return l
+    End Function
+
+    Private Function Find(c As Control, test As Func(Of Control, Boolean), last As Boolean) As Control
+        Dim found As Control = Nothing
+        For Each k As Control In c.Controls
+            If test(k) Then
+                If Not last Then Return k
+                found = k
+            End If
+        Next
+        Return found
+    End Function
+
+    Const Members As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase
+
+    ' A field, or the control behind a WithEvents property.
+    Public Function GetField(o As Object, name As String) As Object
+        Dim f As FieldInfo = o.GetType().GetField(name, Members)
+        If f Is Nothing Then Return o.GetType().GetProperty(name, Members).GetValue(o)
+        Return f.GetValue(o)
+    End Function
+
+    Public Sub SetField(o As Object, name As String, value As Object)
+        o.GetType().GetField(name, Members).SetValue(o, value)
+    End Sub
+
+    Public Function Invoke(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, Members).Invoke(o, args)
+    End Function
+
+    ''' <summary>A value the program keeps under HKCU\Software\<maker>\<program>.</summary>
+    Public Function RegistryValue(program As String, name As String) As String
+        Dim software = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software")
+        For Each maker As String In software.GetSubKeyNames()
+            Dim key = software.OpenSubKey(maker & "\" & program)
+            If key IsNot Nothing Then Return key.GetValue(name)
+        Next
+        Return Nothing
+    End Function
+
+    Public Sub Click(o As Object, handler As String)
+        Invoke(o, handler, o, EventArgs.Empty)
+    End Sub
+End Module
