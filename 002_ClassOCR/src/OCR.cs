@@ -283,12 +283,12 @@ namespace ClassOCR
                 // the canvas is 200 pixels wider and taller than the region. For example, a
                 // 600x300 region gives an 800x500 canvas with the region drawn at (100,100).
                 Bitmap bitmap2 = new Bitmap((int)Math.Round((double)(e.Width + 200f)), (int)Math.Round((double)(e.Height + 200f)), PixelFormat.Format24bppRgb);
+                bitmap2.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
                 Graphics graphics = Graphics.FromImage(bitmap2);
                 graphics.Clear(Color.White);
                 Rectangle destRect = new Rectangle(100, 100, (int)Math.Round(e.Width), (int)Math.Round(e.Height));
                 graphics.DrawImage(bitmap, destRect, e, GraphicsUnit.Pixel);
                 bitmap = (Bitmap)bitmap2.Clone();
-                bitmap.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
                 bitmap2.Dispose();
                 graphics.Dispose();
             }
