@@ -305,10 +305,10 @@ Partial Public Class BatchIndexing
 
         'get the corresponding value from the hash table
 
-        If ht.Item(i + 1).Item("Default") = Nothing Then
+        If ht(i + 1).Item("Default") = Nothing Then
             defaultv = ""
         Else
-            defaultv = CStr(ht.Item(i + 1).Item("Default"))
+            defaultv = CStr(ht(i + 1).Item("Default"))
         End If
 
         defaultv = defaultv.Trim()
@@ -470,7 +470,7 @@ Partial Public Class BatchIndexing
         End If
 
         ' Upper-casing applies to every kind of value, including the image path.
-        If ht.Item(i).Item("Uppercase") <> 0 Then
+        If ht(i + 1).Item("Uppercase") <> 0 Then
             Return replacement.ToUpper
         Else
             Return replacement

@@ -38,6 +38,7 @@ Partial Public Class FormMDI
             Case Else
                 Me.Text = applicationname & " " & Application.ProductVersion.Substring(0, 4)
         End Select
+        loadsettings()
 
         Me.Left = 0
         Me.Top = 0

@@ -1,4 +1,8 @@
 Public Class FormPan
+    Dim g As Graphics 'draws on the thumbnail
+    Dim P As Pen
+    Dim R As Rectangle 'the part of the page the viewer shows, on the thumbnail
+    Dim xx, yy As Integer 'where the drag started
 
     Public Sub New()
         InitializeComponent()
@@ -30,6 +34,19 @@ Public Class FormPan
         xx = e.X
         yy = e.Y
     End Sub
+    ''' <summary>
+    ''' Dragging moves the frame over the thumbnail and the viewer's picture with it.
+    ''' </summary>
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> Windows.Forms.MouseButtons.Left Or sq = 0 Then Exit Sub
+        R = New Rectangle(Math.Max(0, e.X - xx + xx2), Math.Max(0, e.Y - yy + yy2), sq, sq)
+        PictureBox1.Refresh()
+        suspend = True
+        frmViewer.PictureBox2.Left = -R.X * rat
+        frmViewer.PictureBox2.Top = -R.Y * rat2
+        suspend = False
+    End Sub
+
     Private Sub FormPan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         PictureBox1.Width = 146

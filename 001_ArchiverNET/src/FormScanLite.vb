@@ -13,6 +13,7 @@ Public Class FormScanLite
     Dim frmsave As FormSave
     Dim defaultdir As String
     Dim defaultfile As String
+    Dim cmd As String
     Public Event ScanCompleted As Vintasoft.Twain.VSTwain.ProgressChangedEventHandler
     Public newfilename As String
     Public currentfilename As String

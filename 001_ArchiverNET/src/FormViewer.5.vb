@@ -529,6 +529,30 @@ Partial Public Class FormViewer
 
 
 
+    ''' <summary>
+    ''' The OCR text of the selected rectangle, computed as OCR does, returned for posting into
+    ''' the archive field instead of written to a file; "" when nothing is read.
+    ''' </summary>
+    Function ocrsection_posting() As String
+        Dim factor As Single = ModuleViewerGlobal.img.Width / PictureBox2.Image.Width
+        Dim factory As Single = ModuleViewerGlobal.img.Height / PictureBox2.Image.Height
+        Dim rectres As New RectangleF(20, 20, rect.Width * factor * 2, rect.Height * factory * 2)
+        Dim rectimg As New RectangleF((lastMousex - rect.Width) * factor, (lastMouseY - rect.Height) * factory, rect.Width * factor, rect.Height * factory)
+        Using img As New Bitmap(CInt(rectres.Width + 40), CInt(rectres.Height + 40), Imaging.PixelFormat.Format24bppRgb), g As Graphics = Graphics.FromImage(img)
+            g.Clear(Color.White)
+            g.DrawImage(ModuleViewerGlobal.img, rectres, rectimg, GraphicsUnit.Pixel)
+            img.SetResolution(ModuleViewerGlobal.img.HorizontalResolution * 2, ModuleViewerGlobal.img.VerticalResolution * 2)
+            Dim x1 As New ClassOCR.OCR
+            x1.Sourcebitmap = img
+            x1._OpenFile.Filename = "bitmap"
+            x1._OCRLanguage = ocrlanguage
+            x1._OCRTessdataDirectory = Application.StartupPath + "\tessdata"
+            x1._RegistrationCode = "YOUR-OCR-REGISTRATION-CODE"
+            If x1.OCR_Read() <> 0 Then Return ""
+            Return x1._OCRText.Trim
+        End Using
+    End Function
+
     Sub OCR(ByVal meth As String)
 
         ' The title is restored on both the success and the error path.

@@ -26,7 +26,7 @@ Partial Public Class FormViewer
 
 			bmp_crop = New Bitmap(CInt(rect.Width * sdx), CInt(rect.Height * sdy), Imaging.PixelFormat.Format24bppRgb)
 
-			Dim g As Graphics = Graphics.FromImage(bmp_crop)
+			Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp_crop)
 			g.Clear(Color.White)
 			' lastMousex and lastMouseY mark the bottom-right corner of the selection, so the
 			' source rectangle starts one selection width and height before them, scaled to source

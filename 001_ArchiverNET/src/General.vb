@@ -102,6 +102,54 @@ Module General
     Public ocrlanguage As Integer = 0
     Public reloadwindow As String = ""
 
+    ''' <summary>
+    ''' Start-up: reads what Setup and the viewer write (the registry key, Setup1.resx and
+    ''' Setup2.resx beside the exe), sets the folders and files the program works with, and
+    ''' reopens the last database.
+    ''' </summary>
+    Sub loadsettings()
+        DBspecdirectory = Application.StartupPath & "\DB"
+        If Not Directory.Exists(DBspecdirectory) Then Directory.CreateDirectory(DBspecdirectory)
+        errorlogfile = Application.StartupPath & "\errorlog.txt"
+        drives = Environment.GetLogicalDrives()
+        Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\Archiver")
+        If Not regkey Is Nothing Then
+            lastDB = regkey.GetValue("LastDB", "")
+            thumbsenabled = regkey.GetValue("ThumbsEnabled", "False") = "True"
+            regkey.Close()
+        End If
+        For Each setupfile As String In {"Setup1.resx", "Setup2.resx"}
+            If File.Exists(Application.StartupPath & "\" & setupfile) Then
+                Dim r As New Resources.ResXResourceReader(Application.StartupPath & "\" & setupfile)
+                For Each d As DictionaryEntry In r
+                    Select Case d.Key.ToString
+                        Case "Filters" : filter_string_added = d.Value
+                        Case "Imageviewer" : Imageviewer = d.Value
+                        Case "PDFviewer" : PDFviewer = d.Value
+                        Case "App2LaunchA" : App2LaunchA = d.Value
+                        Case "App2LaunchB" : App2LaunchB = d.Value
+                        Case "App2LaunchC" : App2LaunchC = d.Value
+                        Case "PostitActive" : postitactive = d.Value
+                        Case "TIFFpriority" : TIFFpriority = d.Value
+                        Case "EncapsViewer" : EncapsViewer = d.Value
+                        Case "EncapsPDF" : EncapsPDF = d.Value
+                        Case "TopDrive" : topdrive = d.Value
+                        Case "DriveSubstitution" : makeup_path = d.Value
+                        Case "ArchiveWindow" : ArchiveWindow = d.Value
+                        Case "SearchWindow" : SearchWindow = d.Value
+                        Case "CustomArgumentA" : customargA = d.Value
+                        Case "CustomArgumentB" : customargB = d.Value
+                        Case "CustomArgumentC" : customargC = d.Value
+                        Case "AltExt" : alt_ext = d.Value
+                        Case "OCRLanguage" : ocrlanguage = d.Value
+                    End Select
+                Next
+                r.Close()
+            End If
+        Next
+        If lastDB <> "" AndAlso File.Exists(lastDB) Then opendatabase(lastDB, "")
+    End Sub
+
     Sub opendatabase(ByVal xml As String, ByVal dbfile As String)
         Dim Forder, set_connetion, Cext, n As Integer
         Dim field_attribute As String = ""

@@ -1,0 +1,2 @@
+Public Class FormProgressBar
+End Class
