@@ -381,7 +381,7 @@ Public Class FormScanLite
         Dim scanrectangle As Rectangle
         Dim width As Integer
         Dim src As IntPtr
-        Dim srcaddress As Integer
+        Dim srcaddress As Long
         Dim dest As Integer
         Dim bmpdata As System.Drawing.Imaging.BitmapData
         Dim scanline As Integer
@@ -395,9 +395,7 @@ Public Class FormScanLite
             If scannedimage.PixelFormat = System.Drawing.Imaging.PixelFormat.Format1bppIndexed Then
                 bmpdata = scannedimage.LockBits(scanrectangle, Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format1bppIndexed)
                 src = bmpdata.Scan0
-                ' IntPtr.ToInt32 throws OverflowException when the address does not fit in 32
-                ' bits, so this copy path assumes a 32-bit process.
-                srcaddress = src.ToInt32()
+                srcaddress = src.ToInt64()
                 victor.freeimage(victor.vimage)
                 bitsperpixel = 1
                 rcode = victor.allocimage(victor.vimage, width, height, bitsperpixel)
@@ -439,7 +437,7 @@ Public Class FormScanLite
 
                 bmpdata = bm1.LockBits(scanrectangle, Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                 src = bmpdata.Scan0
-                srcaddress = src.ToInt32()
+                srcaddress = src.ToInt64()
                 wid = victor.vimage.buffwidth
                 bitsperpixel = 24
                 rcode = victor.allocimage(victor.vimage2, width, height, bitsperpixel)
@@ -470,7 +468,7 @@ Public Class FormScanLite
                 ' converted copy.
                 bmpdata = scannedimage.LockBits(scanrectangle, Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                 src = bmpdata.Scan0
-                srcaddress = src.ToInt32()
+                srcaddress = src.ToInt64()
 
                 victor.freeimage(victor.vimage)
                 bitsperpixel = 24

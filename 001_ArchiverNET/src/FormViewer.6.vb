@@ -102,9 +102,7 @@ Partial Public Class FormViewer
 					If bmp_crop.PixelFormat = PixelFormat.Format1bppIndexed Then
 						bmpData = bmp_crop.LockBits(bmpcrop_rect, ImageLockMode.ReadOnly, Imaging.PixelFormat.Format1bppIndexed)
 						Dim scan0 As IntPtr = bmpData.Scan0
-						' The pointer is passed as an Integer, so ToInt32 overflows on an address
-						' above 2 GB; this copy needs a 32-bit process.
-						Dim aa As Integer = scan0.ToInt32
+						Dim aa As Long = scan0.ToInt64
 						If Not vimage_crop.buffwidth = 0 Then Call victor.freeimage(vimage_crop)
 						Dim intVal As Integer = victor.allocimage(vimage_crop, w, h, 1)
 						Dim stride As Integer = bmpData.Stride
@@ -124,7 +122,7 @@ Partial Public Class FormViewer
 					ElseIf bmp_crop.PixelFormat = PixelFormat.Format8bppIndexed Then
 						bmpData = bmp_crop.LockBits(bmpcrop_rect, ImageLockMode.ReadOnly, Imaging.PixelFormat.Format8bppIndexed)
 						Dim scan0 As IntPtr = bmpData.Scan0
-						Dim aa As Integer = scan0.ToInt32
+						Dim aa As Long = scan0.ToInt64
 						If Not vimage_crop.buffwidth = 0 Then Call victor.freeimage(vimage_crop)
 						Dim intVal As Integer = victor.allocimage(vimage_crop, w, h, 8)
 						Dim stride As Integer = bmpData.Stride
@@ -138,7 +136,7 @@ Partial Public Class FormViewer
 					Else
 						bmpData = bmp_crop.LockBits(bmpcrop_rect, ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
 						Dim scan0 As IntPtr = bmpData.Scan0
-						Dim aa As Integer = scan0.ToInt32
+						Dim aa As Long = scan0.ToInt64
 						If Not vimage_crop.buffwidth = 0 Then Call victor.freeimage(vimage_crop)
 						Dim intVal As Integer = victor.allocimage(vimage_crop, w, h, 24)
 						Dim stride As Integer = bmpData.Stride
@@ -451,7 +449,7 @@ Partial Public Class FormViewer
 		Dim bmpcrop_rect As New Rectangle(0, 0, w, h)
 		Dim bmpData As System.Drawing.Imaging.BitmapData = bmp_crop.LockBits(bmpcrop_rect, ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
 		Dim scan0 As IntPtr = bmpData.Scan0
-		Dim aa As Integer = scan0.ToInt32
+		Dim aa As Long = scan0.ToInt64
 		Call victor.freeimage(victor.vimage)
 		Dim intVal As Integer = victor.allocimage(victor.vimage, w, h, 24)
 		Dim stride As Integer = bmpData.Stride

@@ -480,6 +480,17 @@ Module General
             databasename = Path.GetFileNameWithoutExtension(xml)
             databasename = Path.GetFileNameWithoutExtension(databasename)
             xmlfilename = xml
+            ' Each field's settings, ht(1) to ht(nrfields), from <database>_<n>.fxml; a field with
+            ' none gets an empty table.
+            For j = 1 To nrfields
+                ht(j) = New Hashtable()
+                Dim fxml As String = DBspecdirectory & "\" & databasename & "_" & j & ".fxml"
+                If File.Exists(fxml) Then
+                    Using fs As New FileStream(fxml, FileMode.Open)
+                        ht(j) = CType(New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File)).Deserialize(fs), Hashtable)
+                    End Using
+                End If
+            Next
             If defaultfolder <> "" Then frmMain.OpenFileDialog1.InitialDirectory = defaultfolder
 
             '16

@@ -80,11 +80,10 @@ Module victor
                ByRef totalpages As Integer, ByRef pagearray As Integer, ByVal arrayelems As Integer) As Integer
 
     ''' <summary>
-    ''' Raw addresses are passed here as 32-bit Integers, so they can hold a pointer only in a
-    ''' 32-bit process.
+    ''' Copies cnt bytes from src (any address, as a Long) to des (a victor buffer address).
     ''' </summary>
     Public Declare Sub CopyData Lib "kernel32" _
-    Alias "RtlMoveMemory" (ByVal des As Integer, ByVal src As Integer, ByVal cnt As Integer)
+    Alias "RtlMoveMemory" (ByVal des As Integer, ByVal src As Long, ByVal cnt As Integer)
 
     Public Declare Function blur Lib "Tifftek2.DLL" (ByRef srcimg As imgdes, _
     ByRef resimg As imgdes) As Integer
