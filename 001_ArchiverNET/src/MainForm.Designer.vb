@@ -25,6 +25,9 @@ Partial Class MainForm
         Me.DataGridView1 = New System.Windows.Forms.DataGridView
         Me.LabelSelectDatabase = New System.Windows.Forms.Label
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
+        Me.ButtonSearch = New System.Windows.Forms.Button
+        Me.ButtonPost = New System.Windows.Forms.Button
+        Me.ButtonOpen = New System.Windows.Forms.Button
         Me.TabControl1.SuspendLayout()
         Me.TabPageSearch.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -45,6 +48,7 @@ Partial Class MainForm
         '
         Me.TabPageSearch.AutoScroll = True
         Me.TabPageSearch.Controls.Add(Me.DataGridView1)
+        Me.TabPageSearch.Controls.Add(Me.ButtonSearch)
         Me.TabPageSearch.Location = New System.Drawing.Point(4, 22)
         Me.TabPageSearch.Name = "TabPageSearch"
         Me.TabPageSearch.Size = New System.Drawing.Size(336, 536)
@@ -54,6 +58,8 @@ Partial Class MainForm
         'TabPageArchive
         '
         Me.TabPageArchive.AutoScroll = True
+        Me.TabPageArchive.Controls.Add(Me.ButtonOpen)
+        Me.TabPageArchive.Controls.Add(Me.ButtonPost)
         Me.TabPageArchive.Location = New System.Drawing.Point(4, 22)
         Me.TabPageArchive.Name = "TabPageArchive"
         Me.TabPageArchive.Size = New System.Drawing.Size(336, 536)
@@ -72,6 +78,30 @@ Partial Class MainForm
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DataGridView1.Size = New System.Drawing.Size(330, 233)
         Me.DataGridView1.TabIndex = 0
+        '
+        'ButtonSearch
+        '
+        Me.ButtonSearch.Location = New System.Drawing.Point(108, 8)
+        Me.ButtonSearch.Name = "ButtonSearch"
+        Me.ButtonSearch.Size = New System.Drawing.Size(100, 25)
+        Me.ButtonSearch.TabIndex = 1
+        Me.ButtonSearch.Text = "Search"
+        '
+        'ButtonPost
+        '
+        Me.ButtonPost.Location = New System.Drawing.Point(108, 8)
+        Me.ButtonPost.Name = "ButtonPost"
+        Me.ButtonPost.Size = New System.Drawing.Size(100, 25)
+        Me.ButtonPost.TabIndex = 1
+        Me.ButtonPost.Text = "Post"
+        '
+        'ButtonOpen
+        '
+        Me.ButtonOpen.Location = New System.Drawing.Point(214, 8)
+        Me.ButtonOpen.Name = "ButtonOpen"
+        Me.ButtonOpen.Size = New System.Drawing.Size(100, 25)
+        Me.ButtonOpen.TabIndex = 2
+        Me.ButtonOpen.Text = "Open File..."
         '
         'LabelSelectDatabase
         '
@@ -107,4 +137,7 @@ Partial Class MainForm
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents LabelSelectDatabase As System.Windows.Forms.Label
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ButtonSearch As System.Windows.Forms.Button
+    Friend WithEvents ButtonPost As System.Windows.Forms.Button
+    Friend WithEvents ButtonOpen As System.Windows.Forms.Button
 End Class
