@@ -81,4 +81,53 @@ Public Class DatabaseTests
         Assert.Empty(Seen)
         Assert.Equal("DOCS", G("tablename"))
     End Sub
+    ' A field's settings file, as Setup writes it: DB\docs_<field>.fxml.
+    Sub FieldSettings(field As Integer, ParamArray pairs() As Object)
+        Dim h As New Hashtable
+        For k As Integer = 0 To pairs.Length - 1 Step 2
+            h(pairs(k)) = pairs(k + 1)
+        Next
+        Using fs As New FileStream(Path.Combine(specs, "docs_" & field & ".fxml"), FileMode.Create)
+            Call New System.Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(fs, h)
+        End Using
+    End Sub
+
+    Function Box(form As ArchiverNET.MainForm, name As String) As Control
+        Return form.Controls.Find(name, True).Single()
+    End Function
+
+    Function Rows(sql As String) As String
+        Using cn As New SqliteConnection("Data Source=" & docs)
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn)
+                Return CStr(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    <Fact>
+    Sub A5_A6_ArchiveADocumentThenFindIt()
+        FieldSettings(2, "Default", "[BASENAME]", "Uppercase", True)
+        Answer("OK")
+        OpenDatabase("", docs)
+        Dim main As New ArchiverNET.MainForm
+        main.Show()
+        Dim tif As String = Path.Combine(dir, "report 7.tif")
+        main.populate_openimage(tif)
+        Assert.Equal(tif, Box(main, "Entry2").Text)
+        Assert.Equal("REPORT 7", Box(main, "Entry1").Text)
+        Assert.Equal("", Box(main, "Entry0").Text)
+        Invoke(main, "ButtonPost_Click", main, EventArgs.Empty)
+        Assert.Equal("REPORT 7|" & tif, Rows("SELECT TITLE || '|' || FILEPATH FROM DOCS WHERE ID = 2"))
+        Assert.Equal("", Box(main, "Entry2").Text)
+
+        Box(main, "Query1").Text = "port"
+        Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
+        Assert.Equal(1, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+        Assert.Equal("REPORT 7", CType(GetField(main, "DataGridView1"), DataGridView).Rows(0).Cells(1).Value)
+        Box(main, "Query1").Text = ""
+        Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
+        Assert.Equal(2, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+        main.Dispose()
+    End Sub
 End Class
