@@ -280,16 +280,19 @@ Partial Class FormViewer
         'APP1ToolStripMenuItem
         '
         Me.APP1ToolStripMenuItem.Name = "APP1ToolStripMenuItem"
+        Me.APP1ToolStripMenuItem.Visible = False
         Me.APP1ToolStripMenuItem.Text = "Program A"
         '
         'APP2ToolStripMenuItem
         '
         Me.APP2ToolStripMenuItem.Name = "APP2ToolStripMenuItem"
+        Me.APP2ToolStripMenuItem.Visible = False
         Me.APP2ToolStripMenuItem.Text = "Program B"
         '
         'APP3ToolStripMenuItem
         '
         Me.APP3ToolStripMenuItem.Name = "APP3ToolStripMenuItem"
+        Me.APP3ToolStripMenuItem.Visible = False
         Me.APP3ToolStripMenuItem.Text = "Program C"
         '
         'EmailToolStripMenuItem
@@ -305,6 +308,7 @@ Partial Class FormViewer
         'ToolStripSeparator8
         '
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.ToolStripSeparator8.Visible = False
         '
         'SelectDatabaseToolStripMenuItem
         '
@@ -646,6 +650,8 @@ Partial Class FormViewer
         '
         Me.LabelLockScrollbar.Name = "LabelLockScrollbar"
         Me.LabelLockScrollbar.Text = ""
+        Me.LabelLockScrollbar.Visible = False
+        Me.LabelLockScrollbar.Enabled = False
         '
         'ContextMenuConfirmCrop
         '

@@ -412,14 +412,15 @@ Partial Public Class FormViewer
         Dim res As Boolean = openfile2(sourcefile)
     End Sub
 
-    Private Sub MenuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonOpenFile.Click
         openfile()
     End Sub
 
-    Private Sub MenuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        frmMDI.Close()
     End Sub
 
-    Private Sub ButtonPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ButtonPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click, ToolStripButtonPrint.Click
         printimage()
     End Sub
 

@@ -46,7 +46,8 @@ Partial Public Class FormViewer
 
         End Try
     End Sub
-    Private Sub MenuSelectPage_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuSelectPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectPageToolStripMenuItem.Click, ToolStripButtonSelect.Click
+        selectpage()
     End Sub
 
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -70,7 +71,9 @@ Partial Public Class FormViewer
         System.Diagnostics.Process.Start(e.LinkText)
     End Sub
 
-    Private Sub MenuInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InfoToolStripMenuItem.Click
+        If currentfile = "" Or img Is Nothing Then Exit Sub
+        MessageBox.Show(currentfile & vbCrLf & "Size: " & New FileInfo(currentfile).Length & " bytes" & vbCrLf & "Page " & currentpage + 1 & " of " & nrpages & vbCrLf & img.Width & " x " & img.Height & " pixels, " & img.HorizontalResolution & " x " & img.VerticalResolution & " dpi" & vbCrLf & "Pixel format: " & img.PixelFormat.ToString, "File Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>
@@ -95,11 +98,18 @@ Partial Public Class FormViewer
         showthumbnails()
     End Sub
 
-    Private Sub MenuShowThumbs_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuShowThumbs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowThumbnailsToggleToolStripMenuItem.Click, ToolStripButtonThumbnails.Click
+        showthumbnails()
     End Sub
 
-    Private Sub MenuShowPanWindow_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    Private Sub MenuShowPanWindow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowPanningWindowToggleToolStripMenuItem.Click
+        If frmPan Is Nothing Then frmPan = New FormPan
+        If frmPan.Visible Then
+            frmPan.Hide()
+        ElseIf Not img Is Nothing Then
+            frmPan.PictureBox1.Image = New Bitmap(img, Math.Max(1, thumb_w), Math.Max(1, thumb_h))
+            frmPan.Show()
+        End If
     End Sub
 
     Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -192,11 +202,12 @@ Partial Public Class FormViewer
     Private Sub PictureBox2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseEnter
     End Sub
 
-    Private Sub MenuItemClipboard_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItemClipboard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyFullPageToClipboardToolStripMenuItem.Click
+        If Not img Is Nothing Then Clipboard.SetImage(img)
     End Sub
 
 
-    Private Sub MenuEdit_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuEdit_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditToolStripMenuItem.DropDownOpening
         ' Paste is offered only while the clipboard holds a bitmap.
         If Clipboard.GetDataObject.GetDataPresent(DataFormats.Bitmap) Then
             PasteImageFromClipboardToolStripMenuItem.Enabled = True
@@ -205,7 +216,8 @@ Partial Public Class FormViewer
         End If
     End Sub
 
-    Private Sub MenuItemSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItemSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetupToolStripMenuItem.Click
+        frmSetup.ShowDialog()
     End Sub
 
     Private Sub MenuItemKeepOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -421,13 +421,14 @@ Partial Public Class FormViewer
 		End Try
 	End Sub
 
-	Private Sub menuitemAPP1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub menuitemAPP1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles APP1ToolStripMenuItem.Click
+		launchapplication(1)
 	End Sub
-	Private Sub menuitemAPP2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub menuitemAPP2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles APP2ToolStripMenuItem.Click
 		launchapplication(2)
 	End Sub
 
-	Private Sub MenuView_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub MenuView_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles ViewToolStripMenuItem.DropDownOpening
 		If currentfile = "" Then
 			' File info is offered only while a file is open.
 			Me.InfoToolStripMenuItem.Enabled = False
@@ -517,7 +518,7 @@ Partial Public Class FormViewer
 		frmMain.BringToFront()
 	End Sub
 
-	Private Sub MenuItemAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub MenuItemAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
 		Dim s As String = applicationname
 		s = s & vbCrLf & "Version Release " & Application.ProductVersion
 		s = s & vbCrLf & copyright & "  All Rights Reserved."

@@ -29,7 +29,7 @@ Public Class MainForm
         started = True
         If tablename = "" Then
             Dim frmDatabases As New FormDatabases
-            frmDatabases.ShowDialog(frmMDI)
+            frmDatabases.Show(frmMDI)
         End If
     End Sub
 
