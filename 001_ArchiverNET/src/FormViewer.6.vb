@@ -209,8 +209,8 @@ Partial Public Class FormViewer
 		End Try
 	End Sub
 
-	Private Sub MenuItemCopySelToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+	Private Sub MenuItemCopySelToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopySectionClipboardToolStripMenuItem.Click
+		Crop("clipboard")
 	End Sub
 
 	Private Sub PictureBox2_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.LocationChanged
@@ -229,15 +229,23 @@ Partial Public Class FormViewer
 
 
 
-	Private Sub MenuItemOCRPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+	''' <summary>
+	''' OCR of the whole page: the selection is set to the page shown.
+	''' </summary>
+	Private Sub MenuItemOCRPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OCRSimpleToolStripMenuItem.Click, OCRExtendedToolStripMenuItem.Click
+		If PictureBox2.Image Is Nothing Then Exit Sub
+		rect = New Rectangle(0, 0, PictureBox2.Image.Width, PictureBox2.Image.Height)
+		lastMousex = rect.Width
+		lastMouseY = rect.Height
+		OCR("page")
 	End Sub
 
 	Private Sub MenuItemOCRPage2File_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	End Sub
 	Private Sub MenuItemOCRPage2FileAppend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	End Sub
-	Private Sub MenuItemOCRSection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub MenuItemOCRSection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OCRSelectedRectToolStripMenuItem.Click
+		OCR("section")
 	End Sub
 	Private Sub MenuItemOpenOCRTextFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	End Sub
@@ -246,11 +254,74 @@ Partial Public Class FormViewer
 
 	End Sub
 
-	Private Sub MenuItemSaveCurrentpageTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+	''' <summary>
+	''' The current page as TIFF (appended to or overwriting an existing file, as FormSave
+	''' asks) or, for another extension, in that format.
+	''' </summary>
+	Private Sub MenuItemSaveCurrentpageTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsCurrentPageTIFFOrOtherFormatToolStripMenuItem.Click
+		If img Is Nothing Then Exit Sub
+		SaveFileDialog1.Filter = "TIFF (*.tif)|*.tif|BMP (*.bmp)|*.bmp|GIF (*.gif)|*.gif|PNG (*.png)|*.png|JPG (*.jpg)|*.jpg"
+		SaveFileDialog1.OverwritePrompt = False
+		If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+		Dim destfile As String = SaveFileDialog1.FileName
+		Select Case Path.GetExtension(destfile).ToLower
+			Case ".tif", ".tiff"
+				If currentfile = "" Or Path.GetExtension(currentfile).ToLower.StartsWith(".tif") = False Then
+					img.Save(destfile, Imaging.ImageFormat.Tiff)
+				Else
+					Dim append As Boolean
+					If Not asksave(destfile, append) Then Exit Sub
+					SaveTiffRange(destfile, currentpage + 1, currentpage + 1, append)
+				End If
+			Case ".bmp"
+				img.Save(destfile, Imaging.ImageFormat.Bmp)
+			Case ".gif"
+				img.Save(destfile, Imaging.ImageFormat.Gif)
+			Case ".jpg", ".jpeg"
+				img.Save(destfile, Imaging.ImageFormat.Jpeg)
+			Case Else
+				img.Save(destfile, Imaging.ImageFormat.Png)
+		End Select
 	End Sub
 
-	Private Sub MenuItemSaveRangePagesTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	''' <summary>
+	''' For an existing file, FormSave asks whether to append or overwrite; False when cancelled.
+	''' </summary>
+	Private Function asksave(ByVal destfile As String, ByRef append As Boolean) As Boolean
+		append = False
+		If Not File.Exists(destfile) Then Return True
+		frmSave = New FormSave
+		frmSave.Label1.Text = destfile + " file already exists. " + vbCrLf + "Please select an option."
+		frmSave.Tag = ""
+		frmSave.ShowDialog()
+		append = (frmSave.Tag = "Append")
+		Return frmSave.Tag = "Append" Or frmSave.Tag = "Overwrite"
+	End Function
+
+	''' <summary>
+	''' Asks for a page range "from-to" (1-based); False when cancelled or out of range.
+	''' </summary>
+	Private Function askrange(ByRef rangefrom As Integer, ByRef rangeto As Integer) As Boolean
+		Dim answer As String = InputBox("Please enter the range of pages from 1 to " & nrpages & ", e.g. 2-3.", "Range of Pages", "1-" & nrpages)
+		Dim parts() As String = answer.Split("-"c)
+		If parts.Length <> 2 Then Return False
+		rangefrom = Val(parts(0))
+		rangeto = Val(parts(1))
+		Return rangefrom >= 1 And rangeto >= rangefrom And rangeto <= nrpages
+	End Function
+
+	Private Sub MenuItemSaveRangePagesTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsRangeOfPagesTIFFToolStripMenuItem.Click
+		Dim rangefrom, rangeto As Integer
+		If currentfile = "" Or Not askrange(rangefrom, rangeto) Then Exit Sub
+		savetiffpages(rangefrom, rangeto)
+	End Sub
+
+	Private Sub savetiffpages(ByVal rangefrom As Integer, ByVal rangeto As Integer)
+		SaveFileDialog2.Filter = "TIFF (*.tif)|*.tif"
+		SaveFileDialog2.OverwritePrompt = False
+		If SaveFileDialog2.ShowDialog() <> DialogResult.OK Then Exit Sub
+		Dim append As Boolean
+		If asksave(SaveFileDialog2.FileName, append) Then SaveTiffRange(SaveFileDialog2.FileName, rangefrom, rangeto, append)
 	End Sub
 
 	Function SaveTiffRange(ByVal destfile As String, ByVal rangefrom As Integer, ByVal rangeto As Integer, ByVal append As Boolean) As Boolean
@@ -485,7 +556,8 @@ Partial Public Class FormViewer
 		If Not victor.vimage3.buffwidth = 0 Then Call victor.freeimage(victor.vimage3)
 	End Sub
 
-	Private Sub MenuItemSaveALLPagesTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub MenuItemSaveALLPagesTIFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsAllPagesTIFFToolStripMenuItem.Click
+		If currentfile <> "" Then savetiffpages(1, nrpages)
 	End Sub
 
 	''' <summary>

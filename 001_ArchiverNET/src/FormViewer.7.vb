@@ -174,4 +174,56 @@ Partial Public Class FormViewer
     Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         Me.Focus()
     End Sub
+
+    Private Sub ConvertCurrentPageToPDFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertCurrentPageToPDFToolStripMenuItem.Click
+        pdfconversion(currentpage, currentpage)
+    End Sub
+
+    Private Sub ConvertRangeOfPagesToPDFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertRangeOfPagesToPDFToolStripMenuItem.Click
+        Dim rangefrom, rangeto As Integer
+        If askrange(rangefrom, rangeto) Then pdfconversion(rangefrom - 1, rangeto - 1)
+    End Sub
+
+    Private Sub ConvertAllPagesToPDFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertAllPagesToPDFToolStripMenuItem.Click
+        pdfconversion(0, nrpages - 1)
+    End Sub
+
+    Private Sub CopyOrCropSelectedRectangleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyOrCropSelectedRectangleToolStripMenuItem.Click
+        Crop("display")
+    End Sub
+
+    Private Sub SaveSectionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveSectionToolStripMenuItem.Click
+        Crop("file")
+    End Sub
+
+    ''' <summary>
+    ''' The OCR text of the selected rectangle goes into the archive field being entered.
+    ''' </summary>
+    Private Sub PostOCRTextToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PostOCRTextToolStripMenuItem.Click
+        If cell_control Is Nothing OrElse Not cell_control.Enabled Then Exit Sub
+        cell_control.Text = ocrsection_posting()
+        frmMain.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The barcode in the selected rectangle goes into the archive field being entered.
+    ''' </summary>
+    Private Sub PostBarcodeValueToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PostBarcodeValueToolStripMenuItem.Click
+        If cell_control Is Nothing OrElse Not cell_control.Enabled Then Exit Sub
+        Dim factor As Single = img.Width / PictureBox2.Image.Width
+        Dim factory As Single = img.Height / PictureBox2.Image.Height
+        Dim rectimage As New Rectangle((lastMousex - rect.Width) * factor, (lastMouseY - rect.Height) * factory, rect.Width * factor, rect.Height * factory)
+        cell_control.Text = ModuleBarcode.readbarcode(barcodetypesarray, 1, img, rectimage)
+        frmMain.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Scans with the current file as the suggested one; a scan closed with Open is shown.
+    ''' </summary>
+    Private Sub ScanningToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScanningToolStripMenuItem.Click, ToolStripMenuItemScanLite.Click
+        Dim frmScanLite As New FormScanLite
+        frmScanLite.currentfilename = currentfile
+        frmScanLite.ShowDialog()
+        If frmScanLite.Tag = "Open" Then openfile2(frmScanLite.newfilename)
+    End Sub
 End Class

@@ -16,6 +16,7 @@ Public Module Dialogs
     ''' first types text into the dialog's file name or input box.
     ''' </summary>
     Public Sub Answer(ParamArray replies() As String)
+        answers.Clear()
         For Each r As String In replies
             answers.Enqueue(r)
         Next
