@@ -324,7 +324,7 @@ Public Class FormScanLite
                     ' suffix stays four digits only while pagenumber + 1 is below 10000.
                     pagenumberstring = (10000 + pagenumber + 1).ToString.Substring(1)
 
-                    createdfilename = Path.GetDirectoryName(filename) & "\" & Path.GetFileNameWithoutExtension(filename) & pagenumberstring & Path.GetExtension(filename)
+                    createdfilename = Path.Combine(Path.GetDirectoryName(filename), Path.GetFileNameWithoutExtension(filename) & pagenumberstring & Path.GetExtension(filename))
                     If File.Exists(createdfilename) Then
 
                         str = createdfilename & " file already exists.  OK to overwrite the file? Warning:  If overwritten, original file cannot be recovered.?"
