@@ -447,7 +447,7 @@ Partial Public Class FormViewer
 					' through [f] are not quoted.
 					If file.IndexOf(" ") > -1 Then file = Chr(34) + file + Chr(34)
 				End If
-				myprocess.StartInfo.FileName = Chr(34) + App2LaunchA + Chr(34)
+				myprocess.StartInfo.FileName = App2LaunchA
 				myprocess.StartInfo.Arguments = file
 			ElseIf app = 2 Then
 				Dim dir2 = ""
@@ -463,7 +463,7 @@ Partial Public Class FormViewer
 				Else
 					If file.IndexOf(" ") > -1 Then file = Chr(34) + file + Chr(34)
 				End If
-				myprocess.StartInfo.FileName = Chr(34) + App2LaunchB + Chr(34)
+				myprocess.StartInfo.FileName = App2LaunchB
 				myprocess.StartInfo.Arguments = file
 			ElseIf app = 3 Then
 				Dim dir2 = ""
@@ -479,7 +479,7 @@ Partial Public Class FormViewer
 				Else
 					If file.IndexOf(" ") > -1 Then file = Chr(34) + file + Chr(34)
 				End If
-				myprocess.StartInfo.FileName = Chr(34) + App2LaunchC + Chr(34)
+				myprocess.StartInfo.FileName = App2LaunchC
 				myprocess.StartInfo.Arguments = file
 			End If
 			' An app number other than 1 to 3 leaves FileName empty, so Start throws and the error

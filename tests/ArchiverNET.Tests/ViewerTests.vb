@@ -14,6 +14,7 @@ Public Class ViewerTests
         tif = Path.Combine(dir, "three pages.tif")
         WriteTiff(tif, 84, Page("FIRST PAGE"), Page("SECOND PAGE"), Page("THIRD PAGE"))
         Answer()
+        If CType(StartTests.G("frmMDI"), Form).IsDisposed Then DatabaseTests.SetG("frmMDI", New ArchiverNET.FormMDI)
         viewer = New ArchiverNET.FormViewer
         viewer.Show()
         viewer.openfile2(tif)
@@ -134,5 +135,81 @@ Public Class ViewerTests
         Assert.True(Clipboard.ContainsImage())
         Menu("CopyFileNameToClipboardToolStripMenuItem")
         Assert.Equal(tif, Clipboard.GetText())
+    End Sub
+
+    <Fact>
+    Sub A15_NotesBesideTheFileAreShownAndSaved()
+        Dim notes As String = Path.ChangeExtension(tif, ".txt")
+        File.WriteAllText(notes, "old note")
+        DatabaseTests.SetG("postitactive", True)
+        viewer.openfile2(tif)
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is ArchiverNET.FormDemo Or f.GetType().Name = "FormDisappearing")
+        Answer("new note|Save")
+        Menu("NotesToolStripMenuItem")
+        Assert.Contains("old note", Seen(0))
+        Assert.Equal("new note", File.ReadAllText(notes))
+        DatabaseTests.SetG("postitactive", False)
+    End Sub
+
+    <Fact>
+    Sub A16_LaunchProgramWithTheFileArgument()
+        Dim copy As String = Path.Combine(dir, "copy.tif")
+        DatabaseTests.SetG("App2LaunchA", "/bin/cp")
+        DatabaseTests.SetG("customargA", """[f]"" " & copy)
+        Menu("APP1ToolStripMenuItem")
+        For i As Integer = 1 To 50
+            If File.Exists(copy) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.True(File.Exists(copy))
+    End Sub
+
+    <Fact>
+    Sub A18_PdfFilesOpenInThePdfViewer()
+        Dim pdf As String = Path.Combine(dir, "doc.pdf")
+        Using doc As New PdfSharp.Pdf.PdfDocument
+            doc.AddPage()
+            doc.Save(pdf)
+        End Using
+        Answer(pdf & "|Open")
+        Menu("OpenFileToolStripMenuItem")
+        Dim pdfviewer As ArchiverNET.FormPDFViewer = StartTests.G("frmPDFViewer")
+        Assert.Equal(pdf, CType(GetField(pdfviewer, "AxAcroPDF1"), AxAcroPDFLib.AxAcroPDF).src)
+    End Sub
+
+    <Fact>
+    Sub A19_AMadeUpRegistrationCodeLeavesTheDemo()
+        Answer("ABCDEFGH1234567890123456|OK", "OK")
+        Menu("RegistrationToolStripMenuItem")
+        Assert.Contains("incorrect license code", Seen(1))
+        Assert.True(StartTests.G("demoversion"))
+    End Sub
+
+    <Fact>
+    Sub A20_RearrangeTiffPagesStartsWithTheFile()
+        Dim program As String = Path.Combine(dir, "rearrange.sh")
+        Dim marker As String = Path.Combine(dir, "started.txt")
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & marker & """" & vbLf)
+        Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        Dim key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StartTests.ArchiverKey().Replace("\Archiver", "\RearrangeTIFFPages"))
+        Dim before As Object = key.GetValue("ApplicationPath")
+        key.SetValue("ApplicationPath", program)
+        Menu("RearrangePagesTIFFToolStripMenuItem")
+        For i As Integer = 1 To 50
+            If File.Exists(marker) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        If before IsNot Nothing Then key.SetValue("ApplicationPath", before)
+        Assert.Equal(tif, File.ReadAllText(marker).Trim)
+    End Sub
+
+    <Fact>
+    Sub A21_AboutAndHelp()
+        Answer("OK")
+        Menu("AboutToolStripMenuItem")
+        Assert.Contains(CStr(StartTests.G("applicationname")), Seen(0))
+        Answer("unexpected")
+        Menu("HelpArchiverToolStripMenuItem")
+        Assert.StartsWith("Download", Seen(0).Split(":"c)(0).Trim() & "Download")
     End Sub
 End Class
