@@ -130,4 +130,65 @@ Public Class DatabaseTests
         Assert.Equal(2, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
         main.Dispose()
     End Sub
+
+    <Fact>
+    Sub A3_AliasAndRemoveMoveTheSpecificationFiles()
+        Answer("OK")
+        OpenDatabase("", docs)
+        FieldSettings(2, "Default", "x")
+        Dim databases As New ArchiverNET.FormDatabases
+        databases.Show()
+        Dim list As ListBox = GetField(databases, "ListBox1")
+        Assert.Equal("docs,Other", String.Join(",", list.Items.Cast(Of String)))
+        list.SelectedItem = "docs"
+        Answer("archive|OK", "OK")
+        Click(databases, "ButtonAlias_Click")
+        Assert.True(File.Exists(Path.Combine(specs, "archive.db.xml")))
+        Assert.True(File.Exists(Path.Combine(specs, "archive_2.fxml")))
+        Assert.False(File.Exists(Path.Combine(specs, "docs.db.xml")))
+        list.SelectedItem = "archive"
+        Answer("Yes", "OK")
+        Click(databases, "ButtonRemove_Click")
+        Assert.True(File.Exists(Path.Combine(specs, "Backup", "archive.db.xml")))
+        Assert.True(File.Exists(Path.Combine(specs, "Backup", "archive_2.fxml")))
+        Assert.False(File.Exists(Path.Combine(specs, "archive.db.xml")))
+        databases.Dispose()
+    End Sub
+
+    <Fact>
+    Sub A4_SetupKeepsAFieldDefaultAndTheFieldOrder()
+        Answer("OK")
+        OpenDatabase("", docs)
+        SetG("drives", Environment.GetLogicalDrives())
+        Dim setup As New ArchiverNET.FormSetup
+        setup.Show()
+        Dim tabs As TabControl = GetField(setup, "TabControl1")
+        tabs.SelectedIndex = 2
+        Dim fields As ComboBox = GetField(setup, "ComboBoxFields")
+        Dim defaultbox As ComboBox = GetField(setup, "ComboBoxDefault")
+        fields.SelectedIndex = 1
+        defaultbox.Text = "[DATE]"
+        Answer("OK")
+        Click(setup, "ButtonSave_Click")
+        Using fs As New FileStream(Path.Combine(specs, "docs_2.fxml"), FileMode.Open)
+            Assert.Equal("[DATE]", CType(New System.Runtime.Serialization.Formatters.Soap.SoapFormatter().Deserialize(fs), Hashtable)("Default"))
+        End Using
+        fields.SelectedIndex = 0
+        Assert.Equal("", defaultbox.Text)
+        fields.SelectedIndex = 1
+        Assert.Equal("[DATE]", defaultbox.Text)
+
+        tabs.SelectedIndex = 1
+        Dim order As ListBox = GetField(setup, "ListBox1")
+        order.SelectedIndex = 0
+        Click(setup, "ButtonDown1_Click")
+        Answer("OK")
+        Click(setup, "ButtonSave1_Click")
+        Assert.Equal("2,1,3", G("fieldsequencex"))
+        SetG("fieldsequencex", "")
+        Answer()
+        OpenDatabase(Path.Combine(specs, "docs.db.xml"), "")
+        Assert.Equal("2,1,3", G("fieldsequencex"))
+        setup.Dispose()
+    End Sub
 End Class
