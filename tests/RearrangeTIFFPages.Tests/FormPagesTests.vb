@@ -1,23 +1,6 @@
-Imports System.Runtime.InteropServices
-
 <Collection("forms")>
 Public Class FormPagesTests
     Implements IDisposable
-
-    Structure imgdes
-        Dim ibuff, stx, sty, endx, endy, buffwidth, palette, colors, imgtype, bmh, hBitmap As Integer
-    End Structure
-    Structure TiffData
-        Dim ByteOrder, width, length, BitsPSample, comp, SamplesPPixel, PhotoInt, PlanarCfg, vbitcount As Integer
-    End Structure
-    Declare Function allocimage Lib "libtifftek2.so" (ByRef image As imgdes, ByVal wid As Integer, ByVal leng As Integer, ByVal bpp As Integer) As Integer
-    Declare Function zeroimage Lib "libtifftek2.so" (ByVal level As Integer, ByRef image As imgdes) As Integer
-    Declare Sub freeimage Lib "libtifftek2.so" (ByRef image As imgdes)
-    Declare Sub tiffsetxyresolution Lib "libtifftek2.so" (ByVal xres As Integer, ByVal yres As Integer, ByVal resunit As Integer)
-    Declare Function savetifpage Lib "libtifftek2.so" (ByVal filename As String, ByRef img As imgdes, ByVal cmp As Integer, ByVal page As Integer) As Integer
-    Declare Function tiffinfopagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef tdat As TiffData, ByVal page As Integer) As Integer
-    Declare Function tiffgetxyresolutionpagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef xres As Integer, ByRef yres As Integer, ByRef unit As Integer, ByVal page As Integer) As Integer
-    Declare Function tiffgetpageinfo Lib "libtifftek2.so" (ByVal filename As String, ByRef pages As Integer, ByRef arr As Integer, ByVal n As Integer) As Integer
 
     ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "rtp" & Guid.NewGuid().ToString("N"))
     ReadOnly source As String
@@ -70,12 +53,6 @@ Public Class FormPagesTests
         Return t.width & "x" & t.length & " " & t.vbitcount & "bit comp" & t.comp & " " & x & "x" & y & "dpi"
     End Function
 
-    Function Pages(file As String) As Integer
-        Dim n, a As Integer
-        tiffgetpageinfo(file, n, a, 1)
-        Return n
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
         Directory.Delete(dir, True)
@@ -109,7 +86,7 @@ Public Class FormPagesTests
         Dim output As String = Path.Combine(dir, "out.tif")
         Answer(output & "|Save")
         Click(form, "ButtonOK_Click")
-        Assert.Equal(2, Pages(output))
+        Assert.Equal(2, TiffPages(output))
         Assert.Equal("120x80 1bit comp4 200x200dpi", Info(output, 0))
         Assert.Equal("120x90 24bit comp7 300x300dpi", Info(output, 1))
     End Sub
@@ -165,7 +142,7 @@ Public Class FormPagesTests
         Answer("Save", "Yes")
         Click(form, "ButtonOK_Click")
         Assert.Contains("already exists", Seen(1))
-        Assert.Equal(2, Pages(source))
+        Assert.Equal(2, TiffPages(source))
         Assert.Equal("80x120 1bit comp4 200x200dpi", Info(source, 0))
         Assert.Equal(before, Directory.GetFiles(Path.GetTempPath()).Length)
     End Sub

@@ -16,6 +16,8 @@ Public Module Tiffs
     Declare Sub tiffsetxyresolution Lib "libtifftek2.so" (ByVal xres As Integer, ByVal yres As Integer, ByVal resunit As Integer)
     Declare Function savetifpage Lib "libtifftek2.so" (ByVal filename As String, ByRef img As imgdes, ByVal cmp As Integer, ByVal page As Integer) As Integer
     Declare Function tiffinfopagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef tdat As TiffData, ByVal page As Integer) As Integer
+    Declare Function zeroimage Lib "libtifftek2.so" (ByVal level As Integer, ByRef image As imgdes) As Integer
+    Declare Function tiffgetxyresolutionpagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef xres As Integer, ByRef yres As Integer, ByRef unit As Integer, ByVal page As Integer) As Integer
     Declare Function tiffgetpageinfo Lib "libtifftek2.so" (ByVal filename As String, ByRef pages As Integer, ByRef arr As Integer, ByVal n As Integer) As Integer
 
     ''' <summary>A white page at 200 dpi with a line of text; 1-bit pages are thresholded.</summary>
