@@ -191,4 +191,33 @@ Public Class DatabaseTests
         Assert.Equal("2,1,3", G("fieldsequencex"))
         setup.Dispose()
     End Sub
+
+    <Fact>
+    Sub A2_AUdlLinkNamesTheFileAndMoreThan200RecordsGiveTheDemoNotice()
+        For i As Integer = 1 To 200
+            Run(docs, "INSERT INTO DOCS (TITLE, FILEPATH) VALUES ('t', 'f')")
+        Next
+        Dim udl As String = Path.Combine(dir, "docs.udl")
+        File.WriteAllText(udl, "[oledb]" & vbCrLf & "; Everything after this line is an OLE DB initstring" & vbCrLf & "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & docs & vbCrLf, Text.Encoding.Unicode)
+        Answer("OK", "OK")
+        OpenDatabase("", udl)
+        Assert.Equal("FILE NAME=" & udl, G("connection_string"))
+        Assert.True(G("isJetEngine"))
+        Assert.Equal("DOCS", G("tablename"))
+        Assert.Contains("exceeded 200", Seen(1))
+        Assert.Equal(201, G("nrrecords"))
+    End Sub
+
+    <Fact>
+    Sub A2_APasswordMarkedInTheSpecificationIsAskedFor()
+        Dim spec As String = Path.Combine(specs, "secured.db.xml")
+        Dim h As New Hashtable From {{"ConnectionString", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & docs & ";Jet OLEDB:Database Password=[Password]"}, {"Table", "DOCS"}, {"Imagefield", 2}, {"Imagefile", "FILEPATH"}}
+        Using fs As New FileStream(spec, FileMode.Create)
+            Call New System.Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(fs, h)
+        End Using
+        Answer("secret|Continue")
+        OpenDatabase(spec, "")
+        Assert.EndsWith("Password=secret", G("connection_string"))
+        Assert.Equal("DOCS", G("tablename"))
+    End Sub
 End Class

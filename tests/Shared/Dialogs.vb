@@ -62,12 +62,14 @@ Public Module Dialogs
         Return l
     End Function
 
+    ' The first (or last) control at any depth that passes the test.
     Private Function Find(c As Control, test As Func(Of Control, Boolean), last As Boolean) As Control
         Dim found As Control = Nothing
         For Each k As Control In c.Controls
-            If test(k) Then
-                If Not last Then Return k
-                found = k
+            Dim inner As Control = If(test(k), k, Find(k, test, last))
+            If inner IsNot Nothing Then
+                If Not last Then Return inner
+                found = inner
             End If
         Next
         Return found
