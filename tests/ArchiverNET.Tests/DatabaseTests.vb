@@ -220,4 +220,51 @@ Public Class DatabaseTests
         Assert.EndsWith("Password=secret", G("connection_string"))
         Assert.Equal("DOCS", G("tablename"))
     End Sub
+
+    <Fact>
+    Sub A2_ATableWithoutKeyOrFileFieldOpensForQueryAfterAsking()
+        Answer("NOTES|OK", "Yes", "OK", "NOTE|OK")
+        OpenDatabase("", docs)
+        Assert.Contains("Primary Key", Seen(1))
+        Assert.Contains("Image File Field", Seen(3))
+        Assert.Equal("NOTES", G("tablename"))
+        Assert.Equal(0, G("imagefield"))
+        Assert.Equal("NOTE", G("imagefile"))
+    End Sub
+
+    <Fact>
+    Sub A5_EntryBoxesFollowTheFieldSettingsAndAFailedPostIsLogged()
+        Dim popup As String = Path.Combine(dir, "titles.txt")
+        File.WriteAllLines(popup, {"zeta", "alpha"})
+        FieldSettings(2, "Popup", popup, "Sorted", True)
+        FieldSettings(3, "Disabled", True, "Skip", True)
+        FieldSettings(1, "Mask", "000")
+        SetG("errorlogfile", Path.Combine(dir, "errors.log"))
+        Answer("OK")
+        OpenDatabase("", docs)
+        Dim main As New ArchiverNET.MainForm
+        main.Show()
+        Dim titles As ComboBox = Box(main, "Entry1")
+        Assert.Equal({"alpha", "zeta"}, titles.Items.Cast(Of String))
+        Assert.False(Box(main, "Entry2").Enabled)
+        Assert.False(Box(main, "Entry2").TabStop)
+        Assert.IsType(Of MaskedTextBox)(Box(main, "Entry0"))
+        ' With the table gone the insert fails: reported and logged.
+        titles.Text = "O'Brien"
+        Run(docs, "ALTER TABLE DOCS RENAME TO GONE")
+        Answer("OK")
+        Invoke(main, "ButtonPost_Click", main, EventArgs.Empty)
+        Assert.Contains("Error posting", Seen(0))
+        Assert.Contains("DOCS", File.ReadAllText(Path.Combine(dir, "errors.log")))
+        Run(docs, "ALTER TABLE GONE RENAME TO DOCS")
+        Invoke(main, "ButtonPost_Click", main, EventArgs.Empty)
+        ' A value with a quote in it is found; two filled boxes must both match.
+        Box(main, "Query1").Text = "O'Bri"
+        Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
+        Assert.Equal(1, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+        Box(main, "Query2").Text = "nothing like this"
+        Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
+        Assert.Equal(0, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+        main.Dispose()
+    End Sub
 End Class

@@ -212,4 +212,28 @@ Public Class ViewerTests
         Menu("HelpArchiverToolStripMenuItem")
         Assert.StartsWith("Download", Seen(0).Split(":"c)(0).Trim() & "Download")
     End Sub
+
+    <Fact>
+    Sub A12_BarcodeInTheSelectionIsPostedIntoTheField()
+        Dim writer As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.CODE_128}
+        writer.Options.Width = 500
+        writer.Options.Height = 150
+        Dim page As Bitmap = Tiffs.Page("")
+        Using code As Bitmap = writer.Write("ORDER-4711"), g As Graphics = Graphics.FromImage(page)
+            g.DrawImage(code, 100, 200, code.Width, code.Height)
+        End Using
+        Dim file As String = Path.Combine(dir, "barcode.tif")
+        WriteTiff(file, 81, page)
+        viewer.openfile2(file)
+        Menu("ToolStripButtonActual")
+        Dim shown As Integer = CType(GetField(viewer, "PictureBox2"), PictureBox).Image.Width
+        ' The whole page shown is the selection.
+        SetField(viewer, "rect", New Rectangle(0, 0, shown, shown * 600 \ 800))
+        SetField(viewer, "lastMousex", shown)
+        SetField(viewer, "lastMouseY", shown * 600 \ 800)
+        Dim box As New TextBox
+        DatabaseTests.SetG("cell_control", box)
+        Menu("PostBarcodeValueToolStripMenuItem")
+        Assert.Equal("ORDER-4711", box.Text)
+    End Sub
 End Class

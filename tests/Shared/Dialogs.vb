@@ -41,8 +41,8 @@ Public Module Dialogs
         Seen.Add(dialog.Text & ": " & If(message Is Nothing, "", message.GetValue(dialog) & " ") & String.Join(" ", Texts(dialog)))
         Dim button As String = reply(reply.Length - 1)
         If reply.Length > 1 Then
-            Dim box As Control = Find(dialog, Function(c) (TypeOf c Is TextBox Or c.GetType() Is GetType(ComboBox)) And c.Visible And c.Enabled, True)
-            box.Text = reply(0)
+            Dim box As Control = Find(dialog, Function(c) (TypeOf c Is TextBox Or c.GetType() Is GetType(ComboBox) Or TypeOf c Is ListBox) And c.Visible And c.Enabled, True)
+            If TypeOf box Is ListBox Then CType(box, ListBox).SelectedItem = reply(0) Else box.Text = reply(0)
         End If
         Dim b As Button = Find(dialog, Function(c) TypeOf c Is Button And c.Text.Replace("&", "") = button, False)
         If b Is Nothing Then
