@@ -209,7 +209,7 @@ Partial Public Class FormViewer
 
     Private Sub MenuEdit_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditToolStripMenuItem.DropDownOpening
         ' Paste is offered only while the clipboard holds a bitmap.
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Bitmap) Then
+        If Clipboard.ContainsData(DataFormats.Bitmap) Then
             PasteImageFromClipboardToolStripMenuItem.Enabled = True
         Else
             PasteImageFromClipboardToolStripMenuItem.Enabled = False

@@ -131,8 +131,15 @@ Public Class ViewerTests
     <Fact>
     Sub A14_CopyThePageAndTheFileName()
         Clipboard.Clear()
+        Dim edit As ToolStripMenuItem = GetField(viewer, "EditToolStripMenuItem")
+        edit.ShowDropDown()
+        Assert.False(CType(GetField(viewer, "PasteImageFromClipboardToolStripMenuItem"), ToolStripItem).Enabled)
+        edit.HideDropDown()
         Menu("CopyFullPageToClipboardToolStripMenuItem")
         Assert.True(Clipboard.ContainsImage())
+        edit.ShowDropDown()
+        Assert.True(CType(GetField(viewer, "PasteImageFromClipboardToolStripMenuItem"), ToolStripItem).Enabled)
+        edit.HideDropDown()
         Menu("CopyFileNameToClipboardToolStripMenuItem")
         Assert.Equal(tif, Clipboard.GetText())
     End Sub
