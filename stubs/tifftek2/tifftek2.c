@@ -109,6 +109,7 @@ static int make_hbitmap(imgdes *img)
 {
     int w = width(img), h = height(img), b = bpp(img), y, x, status;
     int stride = b == 24 ? w * 4 : img->buffwidth;
+    int format = b == 1 ? FORMAT_1BPP : b == 8 ? FORMAT_8BPP : FORMAT_32BPP_ARGB;
     unsigned char *pixels = calloc((size_t)stride, h);
     void *bitmap = NULL;
     handle *hd;
@@ -125,12 +126,12 @@ static int make_hbitmap(imgdes *img)
         else
             memcpy(d, s, img->buffwidth);
     }
-    status = GdipCreateBitmapFromScan0(w, h, stride, b == 1 ? FORMAT_1BPP : b == 8 ? FORMAT_8BPP : FORMAT_32BPP_ARGB, pixels, &bitmap);
+    status = GdipCreateBitmapFromScan0(w, h, stride, format, pixels, &bitmap);
     if (status == 18) { /* GDI+ not started yet */
         uintptr_t token;
         uint32_t input[6] = {1, 0, 0, 0, 0, 0};
         GdiplusStartup(&token, input, NULL);
-        status = GdipCreateBitmapFromScan0(w, h, stride, b == 1 ? FORMAT_1BPP : b == 8 ? FORMAT_8BPP : FORMAT_32BPP_ARGB, pixels, &bitmap);
+        status = GdipCreateBitmapFromScan0(w, h, stride, format, pixels, &bitmap);
     }
     if (status != 0) {
         free(pixels);
