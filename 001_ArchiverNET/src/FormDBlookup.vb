@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Lookup dialog. The chosen cell comes back in Tag as "row,column", and an empty Tag means no
-''' selection. The buttons call Hide rather than Close, so the form and its Tag can still be read
-''' afterwards.
+''' selection. The buttons end the dialog through DialogResult, which keeps the form, so its Tag
+''' can still be read afterwards.
 ''' </summary>
 Public Class FormDBlookup
     Dim ds As Data.DataSet
@@ -22,7 +22,7 @@ Public Class FormDBlookup
             MessageBox.Show("You have not selected the record.", "No Record Selected", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         Else
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
 
     End Sub
@@ -127,7 +127,7 @@ Public Class FormDBlookup
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         Me.Tag = ""
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub DataGrid1_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles DataGrid1.Navigate

@@ -7,6 +7,7 @@ Public Class FormPDFViewer
         AxAcroPDF1.LoadFile(filename)
         Me.Text = "PDF Viewer - " & filename
         frmMDI.ToolStripStatusLabelFile.Text = filename
+        General.frmMain.populate_openimage(filename)
     End Sub
 
     Private Sub FormPDFViewer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -584,7 +584,7 @@ Partial Public Class FormSetup
 
             MessageBox.Show("You may have to restart the application before the changes take effect.", "Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -121,9 +121,9 @@ Partial Public Class FormSetup
 
         MessageBox.Show("You may have to restart the application before the changes take effect.", "Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-        ' Hide rather than Close keeps the instance and its control values for the next Show. It
-        ' does not raise Closing, so no save prompt appears.
-        Me.Hide()
+        ' DialogResult ends the dialog and keeps the instance and its control values for the next
+        ' ShowDialog.
+        Me.DialogResult = DialogResult.OK
 
 
     End Sub
@@ -164,10 +164,10 @@ Partial Public Class FormSetup
     End Sub
 
     ''' <summary>
-    ''' Hides without raising Closing, so pending edits are kept but not prompted for.
+    ''' Ends the dialog; the instance keeps pending edits for the next ShowDialog.
     ''' </summary>
     Private Sub ButtonClose2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose2.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>
@@ -446,7 +446,7 @@ Partial Public Class FormSetup
             End Try
 
 
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
 
@@ -456,7 +456,7 @@ Partial Public Class FormSetup
     End Sub
 
     Private Sub ButtonClose3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose3.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>

@@ -112,7 +112,7 @@ Module General
         If Not Directory.Exists(DBspecdirectory) Then Directory.CreateDirectory(DBspecdirectory)
         errorlogfile = Application.StartupPath & "\errorlog.txt"
         drives = Environment.GetLogicalDrives()
-        Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\Archiver")
+        Dim regkey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Daldanor Inc\Archiver")
         If Not regkey Is Nothing Then
             lastDB = regkey.GetValue("LastDB", "")
             thumbsenabled = regkey.GetValue("ThumbsEnabled", "False") = "True"

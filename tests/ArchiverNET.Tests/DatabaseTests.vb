@@ -32,13 +32,13 @@ Public Class DatabaseTests
         GetType(ArchiverNET.FormMDI).Assembly.GetType("ArchiverNET.General").GetMethod("opendatabase").Invoke(Nothing, {xml, dbfile})
     End Sub
 
-    ' docs.mdb: DOCS (ID auto-increment key, TITLE, FILEPATH) and NOTES (no key).
+    ' docs.mdb: DOCS (ID auto-increment key, TITLE, FILEPATH) and NOTES (no key). Each test starts
+    ' as a new user: no registry key and no specifications until the start-up settings make them.
     Public Sub New()
         Directory.CreateDirectory(dir)
         If Directory.Exists(specs) Then Directory.Delete(specs, True)
-        Directory.CreateDirectory(specs)
-        SetG("DBspecdirectory", specs)
-        Registry.CurrentUser.CreateSubKey(StartTests.ArchiverKey()).Close()
+        Registry.CurrentUser.DeleteSubKeyTree(StartTests.ArchiverKey(), False)
+        GetType(ArchiverNET.FormMDI).Assembly.GetType("ArchiverNET.General").GetMethod("loadsettings").Invoke(Nothing, Nothing)
         docs = Path.Combine(dir, "docs.mdb")
         Run(docs, "CREATE TABLE DOCS (ID INTEGER PRIMARY KEY AUTOINCREMENT, TITLE VARCHAR(50), FILEPATH TEXT)",
             "CREATE TABLE NOTES (NOTE TEXT)", "INSERT INTO DOCS (TITLE, FILEPATH) VALUES ('first', '/tmp/a.tif')")
@@ -128,6 +128,23 @@ Public Class DatabaseTests
         Box(main, "Query1").Text = ""
         Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
         Assert.Equal(2, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+
+        ' A PDF opened with the viewer's Open arrives too.
+        Dim pdf As String = Path.Combine(dir, "letter.pdf")
+        Using doc As New PdfSharp.Pdf.PdfDocument
+            doc.AddPage()
+            doc.Save(pdf)
+        End Using
+        Dim before As Object = G("frmMain")
+        SetG("frmMain", main)
+        Dim viewer As New ArchiverNET.FormViewer
+        viewer.Show()
+        Answer(pdf & "|Open")
+        CType(GetField(viewer, "OpenFileToolStripMenuItem"), ToolStripItem).PerformClick()
+        SetG("frmMain", before)
+        Assert.Equal(pdf, Box(main, "Entry2").Text)
+        Assert.Equal("LETTER", Box(main, "Entry1").Text)
+        viewer.Dispose()
         main.Dispose()
     End Sub
 
@@ -237,8 +254,8 @@ Public Class DatabaseTests
         Dim popup As String = Path.Combine(dir, "titles.txt")
         File.WriteAllLines(popup, {"zeta", "alpha"})
         FieldSettings(2, "Popup", popup, "Sorted", True)
-        FieldSettings(3, "Disabled", True, "Skip", True)
-        FieldSettings(1, "Mask", "000")
+        FieldSettings(1, "Disabled", True, "Skip", True)
+        FieldSettings(3, "Mask", "000-0000")
         SetG("errorlogfile", Path.Combine(dir, "errors.log"))
         Answer("OK")
         OpenDatabase("", docs)
@@ -246,9 +263,9 @@ Public Class DatabaseTests
         main.Show()
         Dim titles As ComboBox = Box(main, "Entry1")
         Assert.Equal({"alpha", "zeta"}, titles.Items.Cast(Of String))
-        Assert.False(Box(main, "Entry2").Enabled)
-        Assert.False(Box(main, "Entry2").TabStop)
-        Assert.IsType(Of MaskedTextBox)(Box(main, "Entry0"))
+        Assert.False(Box(main, "Entry0").Enabled)
+        Assert.False(Box(main, "Entry0").TabStop)
+        Assert.IsType(Of MaskedTextBox)(Box(main, "Entry2"))
         ' With the table gone the insert fails: reported and logged.
         titles.Text = "O'Brien"
         Run(docs, "ALTER TABLE DOCS RENAME TO GONE")
@@ -258,6 +275,8 @@ Public Class DatabaseTests
         Assert.Contains("DOCS", File.ReadAllText(Path.Combine(dir, "errors.log")))
         Run(docs, "ALTER TABLE GONE RENAME TO DOCS")
         Invoke(main, "ButtonPost_Click", main, EventArgs.Empty)
+        ' The masked box left untouched posts nothing.
+        Assert.Equal("NULL", Rows("SELECT IFNULL(FILEPATH, 'NULL') FROM DOCS WHERE TITLE = 'O''Brien'"))
         ' A value with a quote in it is found; two filled boxes must both match.
         Box(main, "Query1").Text = "O'Bri"
         Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
@@ -265,6 +284,45 @@ Public Class DatabaseTests
         Box(main, "Query2").Text = "nothing like this"
         Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
         Assert.Equal(0, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Sub A4_A5_SetupAndTheLookupGiveTheProgramBackWhenTheyEnd()
+        FieldSettings(2, "DBImportConnectionString", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & docs, "DBImportSQL", "SELECT TITLE FROM DOCS")
+        Answer("OK")
+        OpenDatabase("", docs)
+        Dim main As New ArchiverNET.MainForm
+        main.Show()
+        ' A click on the first record's cell, then Select and Close.
+        Dim clicker As New Timer With {.Interval = 100}
+        AddHandler clicker.Tick, Sub()
+                                     Dim lookup As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal And TypeOf f Is ArchiverNET.FormDBlookup)
+                                     If lookup Is Nothing Then Exit Sub
+                                     clicker.Stop()
+                                     Dim cell As Rectangle = CType(GetField(lookup, "DataGrid1"), DataGrid).GetCellBounds(0, 0)
+                                     Invoke(lookup, "DataGrid1_MouseDown", lookup, New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0))
+                                 End Sub
+        clicker.Start()
+        Answer("Select and Close")
+        Invoke(main, "entrybox_Enter", Box(main, "Entry1"), EventArgs.Empty)
+        Assert.Equal("first", Box(main, "Entry1").Text)
+        Assert.True(main.Enabled)
+
+        ' The viewer's Setup item: the field order's Save, then the viewer tab's Close.
+        Dim viewer As New ArchiverNET.FormViewer
+        viewer.Show()
+        Dim tabs As TabControl = GetField(StartTests.G("frmSetup"), "TabControl1")
+        tabs.SelectedIndex = 1
+        Answer("ButtonSave1", "OK")
+        CType(GetField(viewer, "SetupToolStripMenuItem"), ToolStripItem).PerformClick()
+        Assert.Contains("restart", Seen(1))
+        Assert.True(main.Enabled)
+        tabs.SelectedIndex = 3
+        Answer("ButtonClose3")
+        CType(GetField(viewer, "SetupToolStripMenuItem"), ToolStripItem).PerformClick()
+        Assert.True(main.Enabled)
+        viewer.Dispose()
         main.Dispose()
     End Sub
 End Class

@@ -12,8 +12,8 @@ Public Module Dialogs
     Private lastdialog As Form
 
     ''' <summary>
-    ''' Queues answers for the next modal dialogs, one each: "Yes" clicks that button; "text|OK"
-    ''' first types text into the dialog's file name or input box.
+    ''' Queues answers for the next modal dialogs, one each: "Yes" clicks the button of that text
+    ''' or name; "text|OK" first types text into the dialog's file name or input box.
     ''' </summary>
     Public Sub Answer(ParamArray replies() As String)
         answers.Clear()
@@ -44,12 +44,13 @@ Public Module Dialogs
             Dim box As Control = Find(dialog, Function(c) (TypeOf c Is TextBox Or c.GetType() Is GetType(ComboBox) Or TypeOf c Is ListBox) And c.Visible And c.Enabled, True)
             If TypeOf box Is ListBox Then CType(box, ListBox).SelectedItem = reply(0) Else box.Text = reply(0)
         End If
-        Dim b As Button = Find(dialog, Function(c) TypeOf c Is Button And c.Text.Replace("&", "") = button, False)
+        Dim b As Button = Find(dialog, Function(c) TypeOf c Is Button And (c.Text.Replace("&", "") = button Or c.Name = button), False)
         If b Is Nothing Then
             Seen(Seen.Count - 1) &= " (unexpected)"
             dialog.Close()
         Else
-            b.PerformClick()
+            ' Clicked after this tick ends: a dialog the click opens is answered by the next ticks.
+            b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
         End If
     End Sub
 
