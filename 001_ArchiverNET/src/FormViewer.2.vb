@@ -396,6 +396,9 @@ Partial Public Class FormViewer
                 bytecount = victor.allocimage(victor.vimage, w, h, bit)
                 bytecount = victor.loadtifpagebyindex(sourcefile, victor.vimage, p)
                 img = System.Drawing.Image.FromHbitmap(victor.vimage.hBitmap)
+                ' A page without resolution (0) is taken as 100 dpi, as openfile2 does.
+                If rez_x < 2 Then rez_x = 100
+                If rez_y < 2 Then rez_y = 100
                 img.SetResolution(rez_x, rez_y)
                 ' Divided only after SetResolution, which needs the dpi as read. From here on
                 ' rez_x and rez_y hold dpi/100, so 300 dpi is stored as 3.0.

@@ -71,7 +71,10 @@ Partial Public Class FormViewer
                 Application.DoEvents()
                 img = System.Drawing.Bitmap.FromHbitmap(vimage.hBitmap)
                 ' The bitmap gets the raw resolution before rez_x and rez_y are divided by 100.
-                ' Moving this below the division would store hundredths as the dpi.
+                ' Moving this below the division would store hundredths as the dpi. A file without
+                ' resolution (0) is taken as 100 dpi, as the guard below does.
+                If rez_x < 2 Then rez_x = 100
+                If rez_y < 2 Then rez_y = 100
                 img.SetResolution(rez_x, rez_y)
                 ' Resolution is kept in hundredths of dpi, so sizes below come out as if at 100
                 ' dpi. For example, 300 dpi gives 3.0, and a 2550 px page gives ww = 850.
@@ -278,6 +281,12 @@ Partial Public Class FormViewer
 
     Sub PastefromClipboard()
         Dim data As IDataObject
+        ' A clipboard that hands no image back (Mono's, for an image the program put there) leaves
+        ' the page shown.
+        If Clipboard.GetImage() Is Nothing Then
+            MessageBox.Show("Cannot open image in Clipboard?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         Me.Cursor = Cursors.WaitCursor
         ' An empty currentfile marks an image with no file behind it.
         currentfile = ""

@@ -50,6 +50,12 @@ Partial Public Class FormViewer
             ' second slot. For example, currentpage 7 fills indexes 6..10, labelled 7 to 11.
             If startpage > 0 Then startpage = startpage - 1
             thumbpos = 1
+            ' With LargeChange 5, the highest value a user can scroll to is Maximum - 4. For 20
+            ' pages, the top slot stops at index 16. The range is set before the value, which
+            ' setting them would reset.
+            VScrollBar3.Maximum = nrpages
+            VScrollBar3.SmallChange = 1
+            VScrollBar3.LargeChange = 5
             ' The scrollbar value is the zero-based page in the first slot. Page1_Click and
             ' showmarker both depend on this to map a slot back to its page.
             VScrollBar3.Value = startpage
@@ -200,11 +206,6 @@ Partial Public Class FormViewer
             If Not bmp Is Nothing Then bmp.Dispose()
             ' This leaves the multi-frame image on the frame of the page that was asked for.
             If Not asTIFF Then imgx.SelectActiveFrame(oFDimension, firstpage)
-            ' With LargeChange 5, the highest value a user can scroll to is Maximum - 4. For 20
-            ' pages, the top slot stops at index 16.
-            VScrollBar3.Maximum = nrpages
-            VScrollBar3.SmallChange = 1
-            VScrollBar3.LargeChange = 5
             res = showmarker()
             If VScrollBar3.Value + 5 > nrpages Then
                 lastpage = nrpages

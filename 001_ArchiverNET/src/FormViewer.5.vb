@@ -203,7 +203,8 @@ Partial Public Class FormViewer
     End Sub
 
     Private Sub MenuItemClipboard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyFullPageToClipboardToolStripMenuItem.Click
-        If Not img Is Nothing Then Clipboard.SetImage(img)
+        ' The clipboard gets its own copy: img is disposed when the next file opens.
+        If Not img Is Nothing Then Clipboard.SetImage(New Bitmap(img))
     End Sub
 
 
@@ -265,9 +266,10 @@ Partial Public Class FormViewer
 
 
                 If currentfile = "" Then
-                    ' With no file, only the displayed image is exported and the page range is
-                    ' ignored. Cloning lets it be disposed without touching PictureBox2.
-                    img = DirectCast(PictureBox2.Image.Clone(), Bitmap)
+                    ' With no file, only the image shown (a crop or a paste, which keeps the
+                    ' resolution of its page) is exported and the page range is ignored. Cloning
+                    ' lets it be disposed without touching the viewer's image.
+                    img = DirectCast(ModuleViewerGlobal.img.Clone(), Bitmap)
 
 
                 Else
@@ -312,6 +314,8 @@ Partial Public Class FormViewer
                     pdfpage.Height = img.Height / img.VerticalResolution * 72
 
                     pdfpage.Canvas.DrawImage(img, 0, 0, pdfpage.Width, pdfpage.Height, 0, O2S.Components.PDF4NET.Graphics.Shapes.PDFKeepAspectRatio.Clip, 0)
+                    ' Saved by name: the stream that holds the file open is closed first.
+                    fs.Close()
                     currentdoc.Save(pdffilename)
 
                 Else

@@ -267,7 +267,13 @@ Partial Public Class FormViewer
 		Select Case Path.GetExtension(destfile).ToLower
 			Case ".tif", ".tiff"
 				If currentfile = "" Or Path.GetExtension(currentfile).ToLower.StartsWith(".tif") = False Then
-					img.Save(destfile, Imaging.ImageFormat.Tiff)
+					' libgdiplus writes no indexed TIFF: the page is drawn into a 24-bit copy at its
+					' resolution.
+					Using page As New Bitmap(img.Width, img.Height, Imaging.PixelFormat.Format24bppRgb), g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(page)
+						g.DrawImage(img, 0, 0, img.Width, img.Height)
+						page.SetResolution(rez_x * 100, rez_y * 100)
+						page.Save(destfile, Imaging.ImageFormat.Tiff)
+					End Using
 				Else
 					Dim append As Boolean
 					If Not asksave(destfile, append) Then Exit Sub
@@ -369,6 +375,10 @@ Partial Public Class FormViewer
 				End If
 				status = victor.allocimage(victor.vimage, width, length, bitdepth)
 				status = victor.loadtifpagebyindex(sourcefile, victor.vimage, t)
+				' Each page is saved with its own resolution.
+				Dim xres, yres, resunit As Integer
+				victor.tiffgetxyresolutionpagebyindex(sourcefile, xres, yres, resunit, t)
+				victor.tiffsetxyresolution(xres, yres, resunit)
 				' DoEvents lets the progress bar repaint and keeps the window responsive during
 				' long copies.
 				Application.DoEvents()

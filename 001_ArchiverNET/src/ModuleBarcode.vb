@@ -27,7 +27,10 @@ Module ModuleBarcode
         Next
         Try
             rect.Intersect(New Rectangle(0, 0, image.Width, image.Height))
-            Using section As Bitmap = image.Clone(rect, Imaging.PixelFormat.Format24bppRgb)
+            ' Drawn into a 24-bit bitmap: libgdiplus ignores the format Clone is given for a 1-bit
+            ' page.
+            Using section As New Bitmap(rect.Width, rect.Height, Imaging.PixelFormat.Format24bppRgb), g As Graphics = Graphics.FromImage(section)
+                g.DrawImage(image, New Rectangle(0, 0, rect.Width, rect.Height), rect, GraphicsUnit.Pixel)
                 Dim reader As New BarcodeReader
                 reader.Options.TryHarder = True
                 If formats.Count > 0 Then reader.Options.PossibleFormats = formats

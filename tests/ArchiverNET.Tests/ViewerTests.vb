@@ -68,12 +68,17 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A10_SaveARangeOfPagesKeepsTheirCompression()
+    Sub A10_SaveARangeOfPagesKeepsTheirCompressionAndResolution()
         Dim output As String = Path.Combine(dir, "range.tif")
+        ' The TIFF library last wrote a 300-dpi page (a scan, say).
+        tiffsetxyresolution(300, 300, 2)
         Answer("2-3|OK", output & "|Save")
         Menu("SaveAsRangeOfPagesTIFFToolStripMenuItem")
         Assert.Equal(2, TiffPages(output))
         Assert.Equal(4, TiffInfo(output, 1).comp)
+        Dim xres, yres, unit As Integer
+        tiffgetxyresolutionpagebyindex(output, xres, yres, unit, 1)
+        Assert.Equal(200, xres)
         ' Saving again over it appends when FormSave says so.
         Answer("1-1|OK", output & "|Save", "Append")
         Menu("SaveAsRangeOfPagesTIFFToolStripMenuItem")
@@ -137,9 +142,16 @@ Public Class ViewerTests
         edit.HideDropDown()
         Menu("CopyFullPageToClipboardToolStripMenuItem")
         Assert.True(Clipboard.ContainsImage())
+        ' The clipboard keeps its copy when the next file replaces the page.
+        viewer.openfile2(tif)
         edit.ShowDropDown()
         Assert.True(CType(GetField(viewer, "PasteImageFromClipboardToolStripMenuItem"), ToolStripItem).Enabled)
         edit.HideDropDown()
+        ' Mono hands the image back as nothing: the page stays and can still be zoomed.
+        Answer("OK")
+        Menu("PasteImageFromClipboardToolStripMenuItem")
+        Assert.Equal(New Size(800, 600), CType(StartTests.G("img"), Bitmap).Size)
+        Menu("ZoomInToolStripMenuItem")
         Menu("CopyFileNameToClipboardToolStripMenuItem")
         Assert.Equal(tif, Clipboard.GetText())
     End Sub
@@ -230,17 +242,71 @@ Public Class ViewerTests
             g.DrawImage(code, 100, 200, code.Width, code.Height)
         End Using
         Dim file As String = Path.Combine(dir, "barcode.tif")
-        WriteTiff(file, 81, page)
+        WriteTiff(file, 84, page)
         viewer.openfile2(file)
         Menu("ToolStripButtonActual")
         Dim shown As Integer = CType(GetField(viewer, "PictureBox2"), PictureBox).Image.Width
-        ' The whole page shown is the selection.
-        SetField(viewer, "rect", New Rectangle(0, 0, shown, shown * 600 \ 800))
-        SetField(viewer, "lastMousex", shown)
-        SetField(viewer, "lastMouseY", shown * 600 \ 800)
+        ' The selection around the code, from x 90 to 610 and y 190 to 360 of the 1-bit page.
+        SetField(viewer, "rect", New Rectangle(0, 0, shown * 520 \ 800, shown * 170 \ 800))
+        SetField(viewer, "lastMousex", shown * 610 \ 800)
+        SetField(viewer, "lastMouseY", shown * 360 \ 800)
         Dim box As New TextBox
         DatabaseTests.SetG("cell_control", box)
         Menu("PostBarcodeValueToolStripMenuItem")
         Assert.Equal("ORDER-4711", box.Text)
+    End Sub
+
+    <Fact>
+    Sub A9_AThumbnailOpensThePageItShowsFromAnyStart()
+        Dim five As String = Path.Combine(dir, "five.tif")
+        WriteTiff(five, 84, Page("ONE"), Page("TWO"), Page("THREE"), Page("FOUR"), Page("FIVE"))
+        viewer.openfile2(five)
+        Menu("LastPageToolStripMenuItem")
+        Menu("ShowThumbnailsToggleToolStripMenuItem")
+        Dim slot As Integer = Enumerable.Range(1, 5).First(Function(n) CType(GetField(viewer, "LabelPage" & n), Label).Text = "5")
+        Dim thumb As PictureBox = GetField(viewer, "Page" & slot)
+        Assert.Equal(thumb.Top - 2, CType(GetField(viewer, "marker2"), Control).Top)
+        Invoke(viewer, "Page1_Click", thumb, EventArgs.Empty)
+        Assert.Equal(4, CurrentPage())
+    End Sub
+
+    <Fact>
+    Sub A9_A10_A11_PagesWithoutResolutionOrNotFromATiff()
+        ' No resolution tags: opened at 100 dpi.
+        Dim plain As String = Path.Combine(dir, "plain.tif")
+        Tiffs.Resolution = 0
+        WriteTiff(plain, 84, Page("NO DPI"), Page("NO DPI TWO"))
+        Tiffs.Resolution = 200
+        viewer.openfile2(plain)
+        Assert.Empty(Seen)
+        Assert.Equal(100, CType(StartTests.G("img"), Bitmap).HorizontalResolution)
+        Menu("ToolStripButtonNext")
+        Assert.Equal(1, CurrentPage())
+        Menu("ZoomInToolStripMenuItem")
+
+        ' A GIF page saved as a TIFF.
+        Dim gif As String = Path.Combine(dir, "page.gif")
+        Page("GIF PAGE").Save(gif, Imaging.ImageFormat.Gif)
+        viewer.openfile2(gif)
+        Dim output As String = Path.Combine(dir, "x.tif")
+        Answer(output & "|Save")
+        Menu("SaveAsCurrentPageTIFFOrOtherFormatToolStripMenuItem")
+        Assert.Equal(1, TiffPages(output))
+        Assert.Equal(800, TiffInfo(output, 0).width)
+
+        ' A crop shown, converted to PDF: its size at the page's 200 dpi.
+        viewer.openfile2(tif)
+        Menu("ToolStripButtonActual")
+        Dim shown As Integer = CType(GetField(viewer, "PictureBox2"), PictureBox).Image.Width
+        SetField(viewer, "rect", New Rectangle(0, 0, shown \ 2, shown \ 4))
+        SetField(viewer, "lastMousex", shown \ 2)
+        SetField(viewer, "lastMouseY", shown \ 4)
+        Menu("CopyOrCropSelectedRectangleToolStripMenuItem")
+        Dim pdf As String = Path.Combine(dir, "crop.pdf")
+        Answer(pdf & "|Save")
+        Menu("ConvertCurrentPageToPDFToolStripMenuItem")
+        Using doc = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Assert.Equal(CInt(CType(StartTests.G("img"), Bitmap).Width / 200 * 72), CInt(doc.Pages(0).Width.Point))
+        End Using
     End Sub
 End Class

@@ -20,6 +20,9 @@ Public Module Tiffs
     Declare Function tiffgetxyresolutionpagebyindex Lib "libtifftek2.so" (ByVal filename As String, ByRef xres As Integer, ByRef yres As Integer, ByRef unit As Integer, ByVal page As Integer) As Integer
     Declare Function tiffgetpageinfo Lib "libtifftek2.so" (ByVal filename As String, ByRef pages As Integer, ByRef arr As Integer, ByVal n As Integer) As Integer
 
+    ''' <summary>The resolution WriteTiff gives its pages; 0 writes none.</summary>
+    Public Resolution As Integer = 200
+
     ''' <summary>A white page at 200 dpi with a line of text; 1-bit pages are thresholded.</summary>
     Function Page(text As String, Optional w As Integer = 800, Optional h As Integer = 600) As Bitmap
         Dim bmp As New Bitmap(w, h, PixelFormat.Format24bppRgb)
@@ -50,7 +53,7 @@ Public Module Tiffs
                 Next
                 Marshal.Copy(row, 0, New IntPtr(img.ibuff + (bmp.Height - 1 - y) * img.buffwidth), row.Length)
             Next
-            tiffsetxyresolution(200, 200, 2)
+            tiffsetxyresolution(Resolution, Resolution, 2)
             savetifpage(file, img, cmp, If(p = 0, -1, 0))
             freeimage(img)
         Next
