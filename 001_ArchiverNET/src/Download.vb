@@ -1,11 +1,12 @@
 Public Class Download
     ''' <summary>
-    ''' Opening a URL through Process relies on shell execute, so the default browser handles it.
+    ''' A URL is handed to the desktop's opener, xdg-open, so the default browser handles it.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             Dim p As New Process
-            p.StartInfo.FileName = "http://www.vendor.example"
+            p.StartInfo.FileName = "xdg-open"
+            p.StartInfo.Arguments = """http://www.vendor.example"""
             p.Start()
             ' Close frees only this Process object; the browser keeps running.
             p.Close()
@@ -20,7 +21,8 @@ Public Class Download
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             Dim p As New Process
-            p.StartInfo.FileName = "http://www.vendor.example/videos.html"
+            p.StartInfo.FileName = "xdg-open"
+            p.StartInfo.Arguments = """http://www.vendor.example/videos.html"""
             p.Start()
             p.Close()
             Me.Close()
@@ -33,7 +35,8 @@ Public Class Download
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             Dim p As New Process
-            p.StartInfo.FileName = "http://www.vendor.example/manuals.html"
+            p.StartInfo.FileName = "xdg-open"
+            p.StartInfo.Arguments = """http://www.vendor.example/manuals.html"""
             p.Start()
             p.Close()
             Me.Close()

@@ -68,7 +68,7 @@ Partial Public Class FormViewer
     End Sub
 
     Private Sub RichTextBoxad_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs)
-        System.Diagnostics.Process.Start(e.LinkText)
+        System.Diagnostics.Process.Start("xdg-open", """" & e.LinkText & """")
     End Sub
 
     Private Sub MenuInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InfoToolStripMenuItem.Click

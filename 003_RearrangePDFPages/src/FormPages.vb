@@ -502,8 +502,9 @@ Public Class FormPages
 
 
         ' Opens the source file, not the saved output, with the program registered for its
-        ' extension.
-        proc.StartInfo.FileName = currentfilename
+        ' extension, through the desktop's opener.
+        proc.StartInfo.FileName = "xdg-open"
+        proc.StartInfo.Arguments = """" & currentfilename & """"
         proc.Start()
         ' A nonzero handle tells rearrangepages that a viewer may still be running.
         handle_viewer = proc.Handle
