@@ -367,26 +367,30 @@ Public Class FormPages
 
 
             img_view.SelectActiveFrame(oFDimension, selectitem)
+            ' The page is turned in a copy: libgdiplus keeps a turn of img_view across
+            ' SelectActiveFrame, so the next preview would turn it again.
+            Dim page As New Bitmap(img_view)
 
 
             'check rotation of image
             Select Case arrayrotation(selectitem)
                 Case 0
                 Case 90 'right
-                    img_view.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                    page.RotateFlip(RotateFlipType.Rotate90FlipNone)
                 Case 180
-                    img_view.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                    page.RotateFlip(RotateFlipType.Rotate180FlipNone)
                 Case 270
-                    img_view.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                    page.RotateFlip(RotateFlipType.Rotate270FlipNone)
 
             End Select
 
 
             ' Scale so the whole page fits while keeping its aspect ratio: a 2550 x 3300 page in a
             ' 200 x 260 box gives ratio 0.0784 and a 200 x 259 thumbnail.
-            ratio = Math.Min(PictureBox1.Width / img_view.Width, PictureBox1.Height / img_view.Height)
+            ratio = Math.Min(PictureBox1.Width / page.Width, PictureBox1.Height / page.Height)
 
-            PictureBox1.Image = img_view.GetThumbnailImage(img_view.Width * ratio, img_view.Height * ratio, Nothing, Nothing)
+            PictureBox1.Image = page.GetThumbnailImage(page.Width * ratio, page.Height * ratio, Nothing, Nothing)
+            page.Dispose()
         Catch ex As Exception
             'tif files
             Dim tifdata As TiffData

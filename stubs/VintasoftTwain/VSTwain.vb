@@ -76,10 +76,9 @@ Public Class VSTwain
         Return True
     End Function
 
-    ''' <summary>The page just acquired, as a bitmap of its own.</summary>
+    ''' <summary>The page just acquired, as a bitmap of its own, loaded from the file's bytes (the
+    ''' file stays free; a clone of a 1-bit page loses bytes of each row under Mono).</summary>
     Public Function GetCurrentImage() As Bitmap
-        Using b As New Bitmap(current)
-            Return b.Clone(New Rectangle(0, 0, b.Width, b.Height), b.PixelFormat)
-        End Using
+        Return New Bitmap(New MemoryStream(File.ReadAllBytes(current)))
     End Function
 End Class

@@ -1,6 +1,7 @@
 // Stand-in for tessnet2, the Windows-only Tesseract 2 wrapper: only the members ClassOCR calls.
 // Recognition is handed to Debian's tesseract command (packages tesseract-ocr, tesseract-ocr-eng),
-// whose TSV output gives the words with their block/paragraph/line numbers and boxes.
+// whose TSV output gives the words with their block/paragraph/line numbers and boxes. A failure of
+// the command (no data for the language, tesseract missing, a non-zero exit) is thrown by DoOCR.
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -8,6 +9,7 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.Globalization;
 using System.IO;
+using System.Text;
 
 namespace tessnet2
 {
@@ -46,6 +48,9 @@ namespace tessnet2
         public int Init(string tessdata, string language, bool numericMode)
         {
             this.language = string.IsNullOrEmpty(language) ? "eng" : language.ToLowerInvariant();
+            // The folder may come with Windows separators, which the tesseract command would not read.
+            if (tessdata != null)
+                tessdata = tessdata.Replace('\\', Path.DirectorySeparatorChar);
             this.tessdata = tessdata != null && File.Exists(Path.Combine(tessdata, this.language + ".traineddata")) ? tessdata : null;
             if (numericMode)
                 variables["tessedit_char_whitelist"] = "0123456789";
@@ -67,7 +72,7 @@ namespace tessnet2
                     args += " --tessdata-dir \"" + tessdata + "\"";
                 foreach (var v in variables)
                     args += " -c \"" + v.Key + "=" + v.Value + "\"";
-                args += " tsv";
+                args += " -c tessedit_create_tsv=1";
                 var start = new ProcessStartInfo("tesseract", args)
                 {
                     UseShellExecute = false,
@@ -76,17 +81,16 @@ namespace tessnet2
                 };
                 using (Process p = Process.Start(start))
                 {
-                    p.ErrorDataReceived += (s, e) => { };
+                    var errors = new StringBuilder();
+                    p.ErrorDataReceived += (s, e) => { if (e.Data != null) lock (errors) errors.AppendLine(e.Data); };
                     p.BeginErrorReadLine();
                     string tsv = p.StandardOutput.ReadToEnd();
                     p.WaitForExit();
+                    if (p.ExitCode != 0)
+                        throw new InvalidOperationException("tesseract failed: " + errors);
                     words = Parse(tsv);
                 }
                 Progress(100);
-            }
-            catch (Exception)
-            {
-                words = new List<Word>();
             }
             finally
             {

@@ -46,6 +46,32 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Sub A17_AOneBitPageScannedToBmpKeepsItsPixels()
+        ' The feeder's only page: 1 bit, 1700 pixels wide (8.5 inches at 200 dpi), a black band
+        ' over white.
+        Dim onebit As New Bitmap(1700, 200, Imaging.PixelFormat.Format1bppIndexed)
+        Dim data As Imaging.BitmapData = onebit.LockBits(New Rectangle(0, 0, 1700, 200), Imaging.ImageLockMode.WriteOnly, onebit.PixelFormat)
+        Dim rows(data.Stride * 200 - 1) As Byte
+        For i As Integer = data.Stride * 50 To rows.Length - 1
+            rows(i) = 255
+        Next
+        Runtime.InteropServices.Marshal.Copy(rows, 0, data.Scan0, rows.Length)
+        onebit.UnlockBits(data)
+        Directory.Delete(feeder, True)
+        Directory.CreateDirectory(feeder)
+        onebit.Save(Path.Combine(feeder, "1.bmp"), Imaging.ImageFormat.Bmp)
+        Dim output As String = Path.Combine(dir, "scan.bmp")
+        Answer(output & "|Save")
+        Click(scan, "ButtonScan_Click")
+        ' Rows of 216 bytes (1700 bits rounded up to 4 bytes) behind a 62-byte header.
+        Assert.Equal(62 + 200 * 216, New FileInfo(output).Length)
+        Using page As New Bitmap(output)
+            Assert.Equal(Color.Black.ToArgb(), page.GetPixel(5, 5).ToArgb())
+            Assert.Equal(Color.White.ToArgb(), page.GetPixel(1690, 150).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Sub A17_NoFeederIsReported()
         Environment.SetEnvironmentVariable("ARCHIVER_SCANNER_FEEDER", Path.Combine(dir, "none"))
         Answer("OK")

@@ -164,6 +164,24 @@ namespace ClassOCR.Tests
             string text = Path.Combine(dir, "note.tif");
             File.WriteAllText(text, "not an image");
             Assert.Equal(-1011, Reader(text).OCR_Read());
+            // No data for the language anywhere: the engine's failure, not empty text.
+            ocr = Reader("bitmap");
+            ocr.Sourcebitmap = Page(("X", 100));
+            ocr._OCRLanguage = OCRLanguage.Dutch;
+            Assert.Equal(-1303, ocr.OCR_Read());
+        }
+
+        [Fact]
+        public void C1_LanguageDataInTheProgramsTessdataFolderIsUsed()
+        {
+            // As the viewer names it: the program's folder, a Windows separator, "tessdata".
+            Directory.CreateDirectory(Path.Combine(dir, "tessdata"));
+            File.Copy("/usr/share/tesseract-ocr/5/tessdata/eng.traineddata", Path.Combine(dir, "tessdata", "eng.traineddata"));
+            var ocr = Reader("bitmap");
+            ocr.Sourcebitmap = Page(("FOLDER DATA", 300));
+            ocr._OCRTessdataDirectory = dir + "\\tessdata";
+            Assert.Equal(0, ocr.OCR_Read());
+            Assert.Contains("FOLDER DATA", ocr._OCRText);
         }
 
         [Fact]

@@ -92,6 +92,38 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
+    Sub T4_ButtonsTwentyPixelsHighShowTheirCaptions()
+        For Each name As String In {"ButtonRefresh", "ButtonDeleteSelected"}
+            Dim button As Button = GetField(form, name)
+            Using shot As New Bitmap(button.Width, button.Height)
+                button.DrawToBitmap(shot, New Rectangle(0, 0, button.Width, button.Height))
+                Dim dark As Integer = 0
+                For x As Integer = 4 To button.Width - 5
+                    For y As Integer = 4 To button.Height - 5
+                        If shot.GetPixel(x, y).GetBrightness() < 0.3 Then dark += 1
+                    Next
+                Next
+                Assert.True(dark > 20, name & " shows no caption")
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Sub T3_PreviewShowsThePageWithItsOwnRotationOnly()
+        Dim box As PictureBox = GetField(form, "PictureBox1")
+        SelectOnly(1)                                     ' 100x60
+        Click(form, "ClockwiseToolStripMenuItem_Click")
+        Assert.True(box.Image.Height > box.Image.Width)
+        Invoke(form, "LinkLabelZoom_LinkClicked", form, Nothing)
+        Assert.True(box.Image.Height > box.Image.Width)
+        SelectOnly(0)
+        SelectOnly(1)
+        Assert.True(box.Image.Height > box.Image.Width)
+        Click(form, "NoRotationToolStripMenuItem_Click")
+        Assert.True(box.Image.Height < box.Image.Width)
+    End Sub
+
+    <Fact>
     Sub T3_RotatedPageSwapsItsResolution()
         Dim img As imgdes
         allocimage(img, 50, 40, 8)
