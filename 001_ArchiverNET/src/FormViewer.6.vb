@@ -85,7 +85,8 @@ Partial Public Class FormViewer
 							append = True
 
 						ElseIf frmSave.Tag = "Overwrite" Then
-							bmp_crop.Save(SaveFileDialog4.FileName, Imaging.ImageFormat.Tiff)
+							' savetifpage below starts the file anew; GDI+ under Mono writes no
+							' indexed (1-bit) TIFF.
 
 						Else
 							Exit Sub

@@ -114,6 +114,9 @@ Public Class ViewerTests
         Answer(section & "|Save", "Append")
         Menu("SaveSectionToolStripMenuItem")
         Assert.Equal(2, TiffPages(section))
+        Answer(section & "|Save", "Overwrite")
+        Menu("SaveSectionToolStripMenuItem")
+        Assert.Equal(1, TiffPages(section))
     End Sub
 
     <Fact>
