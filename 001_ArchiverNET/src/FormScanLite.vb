@@ -409,9 +409,9 @@ Public Class FormScanLite
                     ' destination use separate row widths (Stride and buffwidth) because the two
                     ' may differ.
                     destoffset = ((height - i - 1) * victor.vimage.buffwidth)
-                    ' At 1 bit per pixel, a row holds width / 8 bytes, for example 2480 pixels
-                    ' gives 310 bytes.
-                    victor.CopyData(dest + destoffset, srcaddress + srcoffset, CInt(width / 8))
+                    ' At 1 bit per pixel, a row holds (width + 7) \ 8 bytes, for example 2480
+                    ' pixels gives 310 bytes and 1700 gives 213.
+                    victor.CopyData(dest + destoffset, srcaddress + srcoffset, (width + 7) \ 8)
                 Next i
             ElseIf scannedimage.PixelFormat = System.Drawing.Imaging.PixelFormat.Format8bppIndexed Then
                 Dim bm1 As Bitmap

@@ -376,6 +376,8 @@ Partial Public Class FormViewer
         Dim bm As Bitmap
         Dim res As Boolean
         Try
+            ' The turned img keeps the page's resolution, x and y swapped.
+            Dim xres As Single = img.HorizontalResolution, yres As Single = img.VerticalResolution
             ' The pixels are copied and the old img is disposed before the copy is rotated. Any
             ' value other than 90 turns the image by 270.
             If r = 90 Then
@@ -393,6 +395,7 @@ Partial Public Class FormViewer
                 img = New Bitmap(bm)
                 bm.Dispose()
             End If
+            If xres > 0 Then img.SetResolution(yres, xres)
 
             ' isrotated flips on every quarter turn, because each 90 or 270 turn swaps width and
             ' height. Two turns in either direction bring it back to 0. rotatevar holds only the

@@ -347,6 +347,8 @@ Partial Public Class FormViewer
                         ' Selecting the frame first makes the size and resolution below belong to
                         ' page i, so pages may differ in size.
                         img.SelectActiveFrame(objDimension, i)
+                        ' A page without resolution (0) is taken as 100 dpi, as the viewer opens it.
+                        img.SetResolution(If(img.HorizontalResolution < 2, 100, img.HorizontalResolution), If(img.VerticalResolution < 2, 100, img.VerticalResolution))
 
                         newpage.Width = img.Width / img.HorizontalResolution * 72
                         newpage.Height = img.Height / img.VerticalResolution * 72

@@ -114,9 +114,9 @@ Partial Public Class FormViewer
 						For line As Integer = 0 To h - 1
 							Dim pp As Integer = line * stride
 							Dim rr As Integer = ((h - line - 1) * vimage_crop.buffwidth)
-							' For a 1-bit row the length is w / 8 bytes; for example, w=1600
-							' copies 200 bytes per row.
-							victor.CopyData(dbuff + rr, aa + pp, w / 8) 'length in bytes
+							' For a 1-bit row the length is (w + 7) \ 8 bytes; for example, w=1600
+							' copies 200 bytes per row and w=1700 copies 213.
+							victor.CopyData(dbuff + rr, aa + pp, (w + 7) \ 8) 'length in bytes
 						Next
 						bitdepth = 1
 

@@ -159,7 +159,14 @@ Partial Public Class FormViewer
         Dim code As String = InputBox("Please enter the license code.", "Registration", licensecode)
         If code.Trim = "" Then Exit Sub
         licensecode = code.Trim
-        checklicense(53, 38)
+        Try
+            checklicense(53, 38)
+        Catch ex As Exception
+            ' A code too short for checklicense's Substring calls is an incorrect code.
+            demoversion = True
+            licensecode = ""
+            MessageBox.Show("You have entered an incorrect license code.  System reverts back to Demo mode*.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         If Not demoversion Then MessageBox.Show("Thank you for registering.", "Registration", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 

@@ -588,8 +588,8 @@ Module General
                 demoversion = True
                 licensecode = ""
                 MessageBox.Show("You have entered an incorrect license code.  System reverts back to Demo mode***.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
             End If
+            Exit Sub
         End If
         Dim NN As Long
         ' Characters 15-23 as a number, taken mod code2, must equal characters 12-14 minus 100.

@@ -244,6 +244,7 @@ Public Class MainForm
         Else
             frmViewer.Show()
             frmViewer.openfile2(filename)
+            frmViewer.BringToFront()
         End If
     End Sub
 End Class

@@ -217,7 +217,9 @@ namespace ClassOCR
                 try
                 {
                     bitmap = new Bitmap(Sourcebitmap);
-                    bitmap.SetResolution(Sourcebitmap.HorizontalResolution, Sourcebitmap.VerticalResolution);
+                    // A bitmap that reports no resolution (one made in code) is taken at the 96 dpi
+                    // that a new bitmap has on Windows.
+                    bitmap.SetResolution(Sourcebitmap.HorizontalResolution > 0 ? Sourcebitmap.HorizontalResolution : 96, Sourcebitmap.VerticalResolution > 0 ? Sourcebitmap.VerticalResolution : 96);
                 }
                 catch (Exception ex)
                 {

@@ -125,6 +125,22 @@ Public Class DatabaseTests
         Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
         Assert.Equal(1, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)
         Assert.Equal("REPORT 7", CType(GetField(main, "DataGridView1"), DataGridView).Rows(0).Cells(1).Value)
+        ' Its row opens the TIFF in front of the PDF viewer.
+        WriteTiff(tif, 84, Page("REPORT 7"))
+        Dim mdi As New Form With {.IsMdiContainer = True}
+        mdi.Show()
+        Dim viewers() As Object = {G("frmViewer"), G("frmPDFViewer")}
+        SetG("frmViewer", New ArchiverNET.FormViewer With {.MdiParent = mdi})
+        SetG("frmPDFViewer", New ArchiverNET.FormPDFViewer With {.MdiParent = mdi})
+        CType(G("frmViewer"), Form).Show()
+        CType(G("frmPDFViewer"), Form).Show()
+        Invoke(main, "DataGridView1_CellClick", main, New DataGridViewCellEventArgs(0, 0))
+        Assert.Same(G("frmViewer"), mdi.Controls.OfType(Of MdiClient).Single().Controls(0))
+        mdi.Dispose()
+        ' The viewers' shared page goes with them.
+        GetType(ArchiverNET.FormMDI).Assembly.GetType("ArchiverNET.ModuleViewerGlobal").GetField("img").SetValue(Nothing, Nothing)
+        SetG("frmViewer", viewers(0))
+        SetG("frmPDFViewer", viewers(1))
         Box(main, "Query1").Text = ""
         Invoke(main, "ButtonSearch_Click", main, EventArgs.Empty)
         Assert.Equal(2, CType(GetField(main, "DataGridView1"), DataGridView).Rows.Count)

@@ -46,7 +46,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Sub A17_AOneBitPageScannedToBmpKeepsItsPixels()
+    Sub A17_AOneBitPageScannedKeepsItsPixels()
         ' The feeder's only page: 1 bit, 1700 pixels wide (8.5 inches at 200 dpi), a black band
         ' over white.
         Dim onebit As New Bitmap(1700, 200, Imaging.PixelFormat.Format1bppIndexed)
@@ -68,6 +68,13 @@ Public Class ScanTests
         Using page As New Bitmap(output)
             Assert.Equal(Color.Black.ToArgb(), page.GetPixel(5, 5).ToArgb())
             Assert.Equal(Color.White.ToArgb(), page.GetPixel(1690, 150).ToArgb())
+        End Using
+        ' Scanned to TIFF, each row keeps its last partial byte: the last column stays white.
+        output = Path.Combine(dir, "scan.tif")
+        Answer(output & "|Save")
+        Click(scan, "ButtonScan_Click")
+        Using page As New Bitmap(output)
+            Assert.Equal(Color.White.ToArgb(), page.GetPixel(1699, 150).ToArgb())
         End Using
     End Sub
 

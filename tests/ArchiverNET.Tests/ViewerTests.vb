@@ -59,6 +59,16 @@ Public Class ViewerTests
         Menu("RotateClockwiseToolStripMenuItem")
         Assert.Equal(New Size(600, 800), CType(StartTests.G("img"), Bitmap).Size)
         Assert.True(actual.Width > actual.Height And picture.Width < picture.Height)
+        ' The turned page keeps its 200 dpi, and a section of it saves at 200 dpi.
+        SetField(viewer, "rect", New Rectangle(0, 0, 100, 100))
+        SetField(viewer, "lastMousex", 100)
+        SetField(viewer, "lastMouseY", 100)
+        Dim section As String = Path.Combine(dir, "turned.tif")
+        Answer(section & "|Save")
+        Menu("SaveSectionToolStripMenuItem")
+        Dim xres, yres, unit As Integer
+        tiffgetxyresolutionpagebyindex(section, xres, yres, unit, 0)
+        Assert.Equal(200, yres)
         Menu("ToolStripButtonFit")
         Dim panel As Panel = GetField(viewer, "Panel1")
         Assert.True(picture.Height <= panel.Height)
@@ -200,11 +210,15 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A19_AMadeUpRegistrationCodeLeavesTheDemo()
-        Answer("ABCDEFGH1234567890123456|OK", "OK")
-        Menu("RegistrationToolStripMenuItem")
-        Assert.Contains("incorrect license code", Seen(1))
-        Assert.True(StartTests.G("demoversion"))
+    Sub A19_MadeUpRegistrationCodesLeaveTheDemo()
+        ' Cut short by a dash, too short for the number check, and failing only characters 8-11.
+        For Each code As String In {"ABCDEFGH1234567890123456", "7Q3K-99XA-4L2M-ZZ81", "ABCDEFGHIJKLMNOP", "ABCDEFGH0000137000000113"}
+            Answer(code & "|OK", "OK", "OK")
+            Menu("RegistrationToolStripMenuItem")
+            Assert.Contains("incorrect license code", Seen(1))
+            Assert.Equal(2, Seen.Count)
+            Assert.True(StartTests.G("demoversion"))
+        Next
     End Sub
 
     <Fact>
@@ -286,6 +300,12 @@ Public Class ViewerTests
         Menu("ToolStripButtonNext")
         Assert.Equal(1, CurrentPage())
         Menu("ZoomInToolStripMenuItem")
+        Dim plainpdf As String = Path.Combine(dir, "plain.pdf")
+        Answer(plainpdf & "|Save")
+        Menu("ConvertAllPagesToPDFToolStripMenuItem")
+        Using doc = PdfReader.Open(plainpdf, PdfDocumentOpenMode.Import)
+            Assert.Equal(576, CInt(doc.Pages(1).Width.Point))   ' 800 px at 100 dpi
+        End Using
 
         ' A GIF page saved as a TIFF.
         Dim gif As String = Path.Combine(dir, "page.gif")

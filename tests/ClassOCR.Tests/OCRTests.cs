@@ -141,7 +141,8 @@ namespace ClassOCR.Tests
         public void C1_WhitelistLimitsTheCharactersAndProgressReachesTheRegistry()
         {
             var ocr = Reader("bitmap");
-            ocr.Sourcebitmap = Page(("ORDER 12345", 300));
+            // A copy made in code reports no resolution under Mono.
+            ocr.Sourcebitmap = new Bitmap(Page(("ORDER 12345", 300)));
             ocr._LimitedCharacterset = "0123456789";
             Assert.Equal(0, ocr.OCR_Read());
             Assert.Contains("12345", ocr._OCRText);
