@@ -162,6 +162,7 @@ Partial Public Class BatchIndexing
 
                     'warn the user
                     MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
 
                 End Try 'open connection
 
@@ -201,7 +202,6 @@ Partial Public Class BatchIndexing
                             ' The row is filled by position: column ordinal ival must correspond
                             ' to field index ival as used by batchprocessing.
                             primarykey = batchprocessing(ff, ival)
-                            If primarykey.IndexOf("'") > 0 Then primarykey = primarykey.Replace("'", "''")
                             dr(ival) = primarykey 'insert to the database record
 
                         Next
@@ -225,6 +225,7 @@ Partial Public Class BatchIndexing
 
                 'generate the new filename
                 dir2 = destfolder + System.IO.Path.GetFileName(ff)
+                file_not_copied = False
                 Try 'to move file
                     ' File.Copy without overwrite throws if the target exists; that is logged and
                     ' the original is kept.
@@ -289,7 +290,9 @@ Partial Public Class BatchIndexing
             LabelProgress.Text = prompt
             MessageBox.Show(prompt, "Batch Processing", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception 'if try to get files fails
-
+            If Not cn_batch Is Nothing Then cn_batch.Close()
+            MessageBox.Show("Error processing " + dir + " folder. See " + errorlogfile + "." + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            SW.WriteLine(dte & " Batch Processing - " + dir + " " + ex.Message)
         End Try
 
     End Sub
@@ -355,7 +358,7 @@ Partial Public Class BatchIndexing
                     ' gives 3.
                     element = CInt(Val(defaultv.Substring(6))) 'get the file element number
 
-                    If element <= 5 Then
+                    If element >= 1 And element <= 5 Then
                         replacement = parts(element - 1)
                     Else
                         Return "" 'not a valid number
@@ -373,7 +376,7 @@ Partial Public Class BatchIndexing
                     Dim element As Integer
                     element = CInt(Val(defaultv.Substring(6)))
 
-                    If element <= 5 Then
+                    If element >= 1 And element <= 5 Then
                         replacement = parts(element - 1)
                     Else
                         Return "" 'not a valid number
@@ -508,6 +511,7 @@ Partial Public Class BatchIndexing
                 Call savesettings()
             End If
         End If
+        regkey.Close()
     End Sub
 
     Private Sub ButtonSaveSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveSettings.Click

@@ -97,7 +97,8 @@ Public Class FormDBlookup
             ' A click on cell row 3, column 2 gives Tag "3,2". A row-header click on row 3 gives
             ' "3,0".
             Dim myHit As DataGrid.HitTestInfo = DataGrid1.HitTest(mycoords)
-            If myHit.Type = DataGrid.HitTestType.ColumnHeader Then
+            ' A click outside every row (Row -1) selects nothing either.
+            If myHit.Type = DataGrid.HitTestType.ColumnHeader Or myHit.Row < 0 Then
                 Me.Tag = ""
                 Return
             End If

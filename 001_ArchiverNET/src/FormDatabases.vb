@@ -33,7 +33,7 @@ Public Class FormDatabases
             Filename = Filenames(i)
             Filename = System.IO.Path.GetFileNameWithoutExtension(Filename)
             Filename = System.IO.Path.GetFileNameWithoutExtension(Filename)
-            ListBox1.Items.Add(System.IO.Path.GetFileNameWithoutExtension(Filename))
+            ListBox1.Items.Add(Filename)
         Next
         ' "Other" is always added last. So a count of 1 below means no definition files were
         ' found.
@@ -315,6 +315,8 @@ Public Class FormDatabases
         open()
     End Sub
     Sub open()
+        ' Nothing to open while no entry is selected.
+        If ListBox1.SelectedIndex = -1 Then Exit Sub
         If ListBox1.SelectedItem = "Other" Then
             selectother()
             Exit Sub

@@ -220,6 +220,8 @@ Public Class FormDisappearing
         g.FillPath(New SolidBrush(Me.colorselection), r)
 
         r.Dispose()
+        p.Dispose()
+        g.Dispose()
 
     End Sub
 End Class

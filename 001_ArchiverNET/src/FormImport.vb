@@ -106,6 +106,9 @@ Public Class FormImport
             da.DeleteCommand = dbcmdbuilder.GetDeleteCommand
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & ftomajs, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cn.Close()
+            swerror.Close()
+            Exit Sub
         End Try
 
         LabelStatus.Text = ""
@@ -136,9 +139,6 @@ Public Class FormImport
                                 ' throws here and goes to the error prompt.
                                 If parse(cbo(i).SelectedIndex - 1) <> "" Then
                                     temp = parse(cbo(i).SelectedIndex - 1)
-                                    If temp.IndexOf("'") > 0 Then
-                                        temp = temp.Replace("'", "''")
-                                    End If
                                     dr.Item(i) = temp
                                 Else
                                     dr.Item(i) = DBNull.Value
@@ -182,7 +182,17 @@ Public Class FormImport
         End While
         ' All rows read from the file are inserted in one batch, using the command built from the
         ' SELECT.
-        da.Update(ds, tablename)
+        Try
+            da.Update(ds, tablename)
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MessageBox.Show("Error posting the imported records.  Error is posted to " & errorlogfile & "." & vbCrLf & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cn.Close()
+            swerror.WriteLine(lrt13 & " Import " & ex.Message)
+            sr.Close()
+            swerror.Close()
+            Exit Sub
+        End Try
         cn.Close()
         Me.Cursor = Cursors.Default
         MessageBox.Show("Done", "Import", MessageBoxButtons.OK, MessageBoxIcon.Warning)

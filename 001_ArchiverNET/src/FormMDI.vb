@@ -112,7 +112,8 @@ Partial Public Class FormMDI
 
             End If
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -176,8 +177,14 @@ Partial Public Class FormMDI
             e.Graphics.DrawImage(bm, New Point((PictureBox1.Width - (bm.Width / resx) * 96) / 2, 10))
             e.Graphics.DrawString(applicationname, wrtFont, myBack, PictureBox1.Width / 2, imgy + wrtPosY, centerformat)
             e.Graphics.DrawString(copyright, wrtFont2, myBack, PictureBox1.Width / 2, imgy + wrtPosY + 32, centerformat)
+            ' A bitmap read from the file, or copied, is released; the embedded one stays.
+            If Not bm Is PictureBox2.Image Then bm.Dispose()
         Catch ex As Exception
             Beep()
         End Try
+        wrtFont.Dispose()
+        wrtFont2.Dispose()
+        myBack.Dispose()
+        centerformat.Dispose()
     End Sub
 End Class

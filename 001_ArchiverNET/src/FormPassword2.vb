@@ -19,13 +19,14 @@ Public Class FormPassword2
         ' needs.
         If TextBoxID.Enabled Then
             t = connection_string.IndexOf("[Id]")
-            ' 4 skips "[Id]", which must be in the string.
-            connection_string = connection_string.Substring(0, t) & TextBoxID.Text.Trim & connection_string.Substring(t + 4)
+            ' 4 skips "[Id]", which must be in the string. The value is quoted, with its quotes
+            ' doubled, so that a ";" or "=" in it stays part of it.
+            connection_string = connection_string.Substring(0, t) & """" & TextBoxID.Text.Trim.Replace("""", """""") & """" & connection_string.Substring(t + 4)
         End If
         If TextBoxPassword.Enabled Then
             t = connection_string.IndexOf("[Password]")
             ' 10 skips "[Password]".
-            connection_string = connection_string.Substring(0, t) & TextBoxPassword.Text.Trim & connection_string.Substring(t + 10)
+            connection_string = connection_string.Substring(0, t) & """" & TextBoxPassword.Text.Trim.Replace("""", """""") & """" & connection_string.Substring(t + 10)
         End If
         Me.Close()
     End Sub

@@ -217,6 +217,7 @@ Public Class FormScanLite
                 ' width 240 gives 240 * 3508 / 2480 = 339.5, which becomes an Integer when passed
                 ' to GetThumbnailImage.
                 Dim height As Single = (width) * (scannedimage.Height / scannedimage.Width)
+                If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
                 PictureBox1.Image = scannedimage.GetThumbnailImage(width, height, Nothing, Nothing)
                 resolutiony = scannedimage.VerticalResolution
                 If Not scannedimage Is Nothing Then
@@ -314,6 +315,7 @@ Public Class FormScanLite
                 If Not scannedimage Is Nothing Then
                     Dim width As Integer = PictureBox1.Width
                     Dim height As Single = (width) * (scannedimage.Height / scannedimage.Width)
+                    If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
                     PictureBox1.Image = scannedimage.GetThumbnailImage(width, height, Nothing, Nothing)
                 End If
 

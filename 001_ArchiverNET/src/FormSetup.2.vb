@@ -266,6 +266,8 @@ Partial Public Class FormSetup
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             valuechanged = False
+            ' A file that failed to read is not left open.
+            If Not fs Is Nothing Then fs.Close()
 
 
         End Try
@@ -288,8 +290,6 @@ Partial Public Class FormSetup
         Dim cFormatter As SoapFormatter
         Dim dummy As Integer
 
-        valuechanged = False
-
         ' deblank the trailing spaces
         ComboBoxDefault.Text = ComboBoxDefault.Text.Trim
         TextBoxMask.Text = TextBoxMask.Text.Trim
@@ -308,6 +308,8 @@ Partial Public Class FormSetup
             If msg <> "" Then
                 If MessageBox.Show(msg, "Database Setup", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
             End If
+            ' Cleared only once the save goes ahead, so a declined save keeps the edits pending.
+            valuechanged = False
 
 
             path = General.DBspecdirectory & "\" & General.databasename & "_" & CStr(f) & ".fxml"
@@ -505,7 +507,7 @@ Partial Public Class FormSetup
             MessageBox.Show("Please re-select a database.", "Database Reset", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -524,6 +526,7 @@ Partial Public Class FormSetup
             ComboBoxDefault.Text = ""
             TextBoxMask.Text = ""
             TextBoxPopup.Text = ""
+            TextBoxMatch.Text = ""
             CheckBoxOverwritable.Checked = False
             CheckBoxSorted.Checked = False
             TextBoxDBImportConnection.Text = ""

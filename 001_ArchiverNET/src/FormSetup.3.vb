@@ -78,8 +78,8 @@ Partial Public Class FormSetup
             End If
         End If
 
-        ' Any exception while writing is swallowed, and the restart notice and Hide below still
-        ' run whether or not the file was written.
+        ' A failure to write is shown and the form stays open; the restart notice follows only a
+        ' written file.
         Try
             Dim ResXWriter1 As System.Resources.ResXResourceWriter
 
@@ -115,7 +115,8 @@ Partial Public Class FormSetup
 
             ResXWriter1.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
 
@@ -152,9 +153,7 @@ Partial Public Class FormSetup
             If result = DialogResult.Yes Then
                 saveDBsettings(currentselection)
             ElseIf result = DialogResult.Cancel Then
-                ' Clearing the flag on Cancel means the next close attempt goes through without
-                ' asking again.
-                valuechanged = False
+                ' The flag stays set on Cancel, so the next close attempt asks again.
                 e.Cancel = True
                 Exit Sub
             End If
@@ -356,14 +355,15 @@ Partial Public Class FormSetup
             Dim archive_key2 As RegistryKey
             archive_key2 = Registry.CurrentUser
             ' OpenSubKey returns Nothing if the key does not exist. SetValue then throws, and the
-            ' outer Catch skips everything after it, so Setup2.resx is not written and the form
-            ' stays open.
+            ' outer Catch shows the error and skips everything after it, so Setup2.resx is not
+            ' written and the form stays open.
             Dim modifykey As RegistryKey = archive_key2.OpenSubKey("Software\Daldanor Inc\Archiver", True)
 
             'MODIFY GENERAL VARIABLEs
             thumbsenabled = CheckBoxThumbsEnabled.Checked
             ' A Boolean passed to SetValue is stored as the string "True" or "False".
             modifykey.SetValue("ThumbsEnabled", thumbsenabled)
+            modifykey.Close()
 
             Dim extt As String
             ' "tif" becomes ".tif", ".tif" is kept, and blank input stays empty.
@@ -442,14 +442,15 @@ Partial Public Class FormSetup
 
                 ResXWriter1.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
 
             Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 

@@ -129,6 +129,7 @@ Partial Public Class FormViewer
             ' An unset value returns Nothing. Directory.Exists then returns False and
             ' InitialDirectory stays unchanged.
             lastdir = regkey1.GetValue("ViewerLastDirectory")
+            regkey1.Close()
 
             If System.IO.Directory.Exists(lastdir) Then OpenFileDialog1.InitialDirectory = lastdir
 
@@ -167,13 +168,14 @@ Partial Public Class FormViewer
 
             Me.Left = 0
             Me.Top = 0
-            ' screenheight must be set before sizethumbnailwindow, which picks its layout by it.
+            ' screenheight and the window height must be set before sizethumbnailwindow, which
+            ' picks its layout by the one and spaces the thumbnails by the other.
             screenwidth = frmMDI.Width - 8
             screenheight = frmMDI.Height - 96
-            sizethumbnailwindow()
             ' Leaves room for frmMain beside this window.
             Me.Width = screenwidth - frmMain.Width - 16 - 12
             Me.Height = screenheight
+            sizethumbnailwindow()
             Panel1.Left = 4
             Panel1.Width = Me.Width - 8 - 4
             Panel1.Top = 54
@@ -229,6 +231,7 @@ Partial Public Class FormViewer
             If Not System.IO.Directory.Exists(tempfolder) Then System.IO.Directory.CreateDirectory(tempfolder)
         Catch ex As Exception
             frmMDI.PictureBox1.Visible = False
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -395,6 +398,7 @@ Partial Public Class FormViewer
                 victor.tiffgetxyresolutionpagebyindex(sourcefile, rez_x, rez_y, vscaled, p)
                 bytecount = victor.allocimage(victor.vimage, w, h, bit)
                 bytecount = victor.loadtifpagebyindex(sourcefile, victor.vimage, p)
+                If Not (img Is Nothing) Then img.Dispose()
                 img = System.Drawing.Image.FromHbitmap(victor.vimage.hBitmap)
                 ' A page without resolution (0) is taken as 100 dpi, as openfile2 does.
                 If rez_x < 2 Then rez_x = 100
@@ -506,7 +510,9 @@ Partial Public Class FormViewer
                 LastPageToolStripMenuItem.Enabled = True
                 NextPageToolStripMenuItem.Enabled = True
             End If
+            openpage = True
         Catch ex As Exception
+            MessageBox.Show("Error opening page." & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 

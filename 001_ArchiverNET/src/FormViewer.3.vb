@@ -31,14 +31,15 @@ Partial Public Class FormViewer
         Try
 
 
-            If Not img Is Nothing Then img.Dispose()
-            If Not imgx Is Nothing Then imgx.Dispose()
+            ' Set to Nothing, so that a failed open leaves no disposed image to size or paint.
+            If Not img Is Nothing Then img.Dispose() : img = Nothing
+            If Not imgx Is Nothing Then imgx.Dispose() : imgx = Nothing
             Dim myExtension As String = System.IO.Path.GetExtension(filename).ToLower()
 
-            Dim explist() As String = {".bmp", ".gif", ".jpg", ".png"}
+            Dim explist() As String = {".bmp", ".gif", ".jpeg", ".jpg", ".png"}
             Dim iExt As Integer
             ' BinarySearch needs explist kept in sorted order. Anything not found, including
-            ' ".jpeg", ".tif" and a file with no extension, takes the TIFF path.
+            ' ".tif" and a file with no extension, takes the TIFF path.
             iExt = System.Array.BinarySearch(explist, myExtension, System.Collections.CaseInsensitiveComparer.Default)
 
             If iExt < 0 Then
@@ -295,8 +296,9 @@ Partial Public Class FormViewer
 
 
         Try
-            If Not img Is Nothing Then img.Dispose()
-            If Not imgx Is Nothing Then imgx.Dispose()
+            ' Set to Nothing, so that a failed open leaves no disposed image to size or paint.
+            If Not img Is Nothing Then img.Dispose() : img = Nothing
+            If Not imgx Is Nothing Then imgx.Dispose() : imgx = Nothing
 
             Try
                 data = Clipboard.GetDataObject()
@@ -364,6 +366,13 @@ Partial Public Class FormViewer
         PagesToolStripMenuItem.Enabled = False
         ShowThumbnailsToggleToolStripMenuItem.Enabled = False
         ToolStripButtonThumbnails.Enabled = False
+        ' A pasted image is a single page: paging no longer reaches the file shown before.
+        nrpages = 1
+        ToolStripButtonFirst.Enabled = False
+        ToolStripButtonPrior.Enabled = False
+        ToolStripButtonLast.Enabled = False
+        ToolStripButtonNext.Enabled = False
+        ToolStripButtonSelect.Enabled = False
         Application.DoEvents()
 
 
@@ -427,6 +436,11 @@ Partial Public Class FormViewer
         ShowThumbnailsToggleToolStripMenuItem.Enabled = False
         ToolStripButtonThumbnails.Enabled = False
         nrpages = 1
+        ToolStripButtonFirst.Enabled = False
+        ToolStripButtonPrior.Enabled = False
+        ToolStripButtonLast.Enabled = False
+        ToolStripButtonNext.Enabled = False
+        ToolStripButtonSelect.Enabled = False
         Application.DoEvents()
     End Sub
 
@@ -483,6 +497,8 @@ Partial Public Class FormViewer
             Me.Cursor = Cursors.WaitCursor
             PictureBox2.SizeMode = PictureBoxSizeMode.Normal
 
+            ' The picture shown so far is released once the new one is set.
+            Dim oldimage As Image = PictureBox2.Image
             ' A small image at 100 dpi or less that is narrower than the panel is shown at its
             ' pixel size, and displayscale has no effect.
             If rez_x <= 1 And img.Width < Panel1.Width Then
@@ -494,6 +510,7 @@ Partial Public Class FormViewer
                 PictureBox2.Height = hh
                 PictureBox2.Image = img.GetThumbnailImage(ww, hh, callb, pointer1)
             End If
+            If Not oldimage Is Nothing Then oldimage.Dispose()
 
             Panel1.Visible = True
             PictureBox2.Visible = True

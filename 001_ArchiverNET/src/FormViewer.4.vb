@@ -105,6 +105,8 @@ Partial Public Class FormViewer
                         ' example above, 1100/3 over 850/3 gives 1.29.
                         ratio = bmp.Height / yres / (bmp.Width / xres)
                     Else
+                        ' Each slot shows its own frame of a multi-frame image.
+                        imgx.SelectActiveFrame(oFDimension, startpage + idx)
                         If imgx.HorizontalResolution > 250 Then
                             bmp = New Bitmap(CInt(imgx.Width / 3), CInt(imgx.Height / 3), PixelFormat.Format24bppRgb)
                             gr2 = Graphics.FromImage(bmp)
@@ -453,7 +455,7 @@ Partial Public Class FormViewer
                 PrintDocument1.PrinterSettings.FromPage = currentpage + 1
                 PrintDocument1.PrinterSettings.ToPage = nrpages
                 PrintDocument1.PrinterSettings.MinimumPage = 1
-                PrintDocument1.PrinterSettings.MaximumPage = nrpages + 1
+                PrintDocument1.PrinterSettings.MaximumPage = nrpages
                 PrintDocument1.PrinterSettings.Copies = 1
                 If nrpages < 2 Then
                     PrintDialog1.AllowSomePages = False

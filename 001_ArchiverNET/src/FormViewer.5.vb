@@ -403,6 +403,8 @@ Partial Public Class FormViewer
         ' for MouseMove and MouseUp.
         startpoint = PictureBox2.PointToScreen(New Point(e.X, e.Y))
         endpoint = PictureBox2.PointToScreen(New Point(e.X, e.Y))
+        ' A click without a drag selects nothing, not the last rectangle again.
+        rect = Rectangle.Empty
 
 
     End Sub
@@ -594,7 +596,7 @@ Partial Public Class FormViewer
             ' Example: width 100 at factor 4 gives 800 px drawn on an 840 px bitmap.
             rectres = New RectangleF(20, 20, CType(((rect.Width * factor) * 2), Single), CType(((rect.Height * factory) * 2), Single))
 
-            img = New Bitmap(CType(((rect.Width * factor) * 2 + 40), Integer), CType(((rect.Height * factor) * 2 + 40), Integer), Imaging.PixelFormat.Format24bppRgb)
+            img = New Bitmap(CType(((rect.Width * factor) * 2 + 40), Integer), CType(((rect.Height * factory) * 2 + 40), Integer), Imaging.PixelFormat.Format24bppRgb)
             Dim g As Graphics
             g = Graphics.FromImage(img)
             g.Clear(Color.White)

@@ -24,6 +24,8 @@ Partial Public Class FormViewer
 
 			Dim rect_dest As New RectangleF(0, 0, rect.Width * sdx, rect.Height * sdy)
 
+			' The crop of an earlier selection is released, whichever way that one ended.
+			If Not bmp_crop Is Nothing Then bmp_crop.Dispose()
 			bmp_crop = New Bitmap(CInt(rect.Width * sdx), CInt(rect.Height * sdy), Imaging.PixelFormat.Format24bppRgb)
 
 			Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp_crop)
@@ -35,6 +37,7 @@ Partial Public Class FormViewer
 			Dim rect_source As New RectangleF((lastMousex - rect.Width) * sdx, (lastMouseY - rect.Height) * sdy, rect.Width * sdx, rect.Height * sdy)
 
 			g.DrawImage(img, rect_dest, rect_source, GraphicsUnit.Pixel)
+			g.Dispose()
 
 			' Bilevel source pages are cropped back to 1 bit, since the crop is always drawn into
 			' a 24-bit bitmap.
@@ -206,7 +209,7 @@ Partial Public Class FormViewer
 			bmp_crop.Dispose()
 			g.Dispose()
 		Catch ex As Exception
-
+			MessageBox.Show("Error encountered.  " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 	End Sub
 
@@ -410,6 +413,7 @@ Partial Public Class FormViewer
 			Next t
 			Me.Cursor = Cursors.Default
 			If showprobar Then frmprogressbar.Close()
+			SaveTiffRange = True
 		Catch ex As Exception
 			Me.Cursor = Cursors.Default
 			If showprobar Then frmprogressbar.Close()
@@ -633,12 +637,12 @@ Partial Public Class FormViewer
 
 	Private Sub KeepThisWindowOpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeepThisWindowOpenToolStripMenuItem.Click
 		If Me.KeepThisWindowOpenToolStripMenuItem.Checked = False Then
-			' The title suffix mirrors the checked state; unchecking removes only the last
-			' character.
+			' The title suffix mirrors the checked state; unchecking removes the two characters
+			' of " *".
 			Me.Text = Me.Text + " *"
 			Me.KeepThisWindowOpenToolStripMenuItem.Checked = True
 		Else
-			Me.Text = Me.Text.Substring(0, Me.Text.Length - 1)
+			Me.Text = Me.Text.Substring(0, Me.Text.Length - 2)
 			Me.KeepThisWindowOpenToolStripMenuItem.Checked = False
 		End If
 	End Sub

@@ -204,28 +204,29 @@ Module General
                 End If
                 Dim sc As New StreamingContext(StreamingContextStates.File)
                 Dim sf As New SoapFormatter(Nothing, sc)
-                Dim sstream As New FileStream(xml, FileMode.Open)
-                ht(0) = CType(sf.Deserialize(sstream), Hashtable)
-                connection_string = CStr(ht(0).Item("ConnectionString"))
-                tablename = CStr(ht(0).Item("Table"))
-                Dim imgvalue As String = CStr(ht(0).Item("Imagefield"))
-                imagefieldenabled = CBool(ht(0).Item("ImagefieldEnabled"))
+                ' Using closes the file also when it cannot be read.
+                Using sstream As New FileStream(xml, FileMode.Open)
+                    ht(0) = CType(sf.Deserialize(sstream), Hashtable)
+                    connection_string = CStr(ht(0).Item("ConnectionString"))
+                    tablename = CStr(ht(0).Item("Table"))
+                    Dim imgvalue As String = CStr(ht(0).Item("Imagefield"))
+                    imagefieldenabled = CBool(ht(0).Item("ImagefieldEnabled"))
 
-                ' Val reads the leading number, so "3" and the integer 3 written at the save step
-                ' both give 3. An empty value means no image field is set yet.
-                If imgvalue = "" Then imagefield = -1 Else imagefield = CInt(Val(imgvalue))
+                    ' Val reads the leading number, so "3" and the integer 3 written at the save step
+                    ' both give 3. An empty value means no image field is set yet.
+                    If imgvalue = "" Then imagefield = -1 Else imagefield = CInt(Val(imgvalue))
 
-                imagefile = CStr(ht(0).Item("Imagefile"))
-                ' Keys missing from the Hashtable return Nothing. Files written by the save step
-                ' below hold only four keys, so these optional settings fall back to "".
-                If ht(0).Item("DefaultDir") = Nothing Then defaultfolder = "" Else defaultfolder = CStr(ht(0).Item("DefaultDir"))
-                If ht(0).Item("SequenceIndexing") = Nothing Then fieldsequencex = "" Else fieldsequencex = CStr(ht(0).Item("SequenceIndexing"))
-                If ht(0).Item("SequenceQuery") = Nothing Then fieldsequenceq = "" Else fieldsequenceq = CStr(ht(0).Item("SequenceQuery"))
-                If ht(0).Item("DefaultQuery") = Nothing Then default_query = "" Else default_query = CStr(ht(0).Item("DefaultQuery"))
-                ' ht(0) is only a scratch slot for loading. Clearing it leaves nothing from the
-                ' setup file in the shared array.
-                ht(0).Clear()
-                sstream.Close()
+                    imagefile = CStr(ht(0).Item("Imagefile"))
+                    ' Keys missing from the Hashtable return Nothing. Files written by the save step
+                    ' below hold only four keys, so these optional settings fall back to "".
+                    If ht(0).Item("DefaultDir") = Nothing Then defaultfolder = "" Else defaultfolder = CStr(ht(0).Item("DefaultDir"))
+                    If ht(0).Item("SequenceIndexing") = Nothing Then fieldsequencex = "" Else fieldsequencex = CStr(ht(0).Item("SequenceIndexing"))
+                    If ht(0).Item("SequenceQuery") = Nothing Then fieldsequenceq = "" Else fieldsequenceq = CStr(ht(0).Item("SequenceQuery"))
+                    If ht(0).Item("DefaultQuery") = Nothing Then default_query = "" Else default_query = CStr(ht(0).Item("DefaultQuery"))
+                    ' ht(0) is only a scratch slot for loading. Clearing it leaves nothing from the
+                    ' setup file in the shared array.
+                    ht(0).Clear()
+                End Using
                 field_attribute = "1cc"
             Else
                 Exit Sub
@@ -310,6 +311,7 @@ Module General
                 Next
                 If vcheck = False Then
                     MessageBox.Show("Table Name does not match DB setup.  Please check the Database setup.  You may need to delete the db.xml specification file for this database.  Contact technical support. ", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cn.Close()
                     Exit Sub
                 End If
             Else
@@ -323,6 +325,7 @@ Module General
                         tablename = CType(dti.ListBox1.SelectedItem, String)
                     Else
                         MessageBox.Show("Table Name has not been specified.  Plese re-select the database.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                        cn.Close()
                         Exit Sub
                     End If
                 End If
@@ -368,9 +371,13 @@ Module General
                 Dim errormsg As String = "The selected database is not valied.  The database must be updated and have a Primary Key field.  Please select another database."
                 errormsg = errormsg + vbCrLf + vbCrLf + "Do you still wish to open the database for limited use (only query)?  Do not use for posting or editing, it will cause errors."
                 If MessageBox.Show(errormsg, "Invalid Database", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                    ' No column is the key; the key of a database opened before does not carry over.
+                    primarykeyfield = ""
+                    primarykeyfieldnumber = -1
                     errormsg = "The database will now open in limited mode for query only.  Create a new database with a Primary Key field as soon as possible.  Use the export option in the query and import the data into the new database.  Refer to User Guide or contact Technical Support for help."
                     MessageBox.Show(errormsg, "Invalid Database", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
+                    cn.Close()
                     Exit Sub
                 End If
             End Try
@@ -426,6 +433,7 @@ Module General
                         imagefile = db_array(imagefield, 0)
                     Else
                         MessageBox.Show("Imagefile field has not been specified.  Plese re-select the database.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        cn.Close()
                         Exit Sub
                     End If
                 End If
@@ -434,6 +442,7 @@ Module General
                 ' since setup makes them differ, and the open stops.
                 If imagefile.ToUpper <> db_array(imagefield, 0).ToUpper Then
                     MessageBox.Show("Error encountered reading database settings (Imagefile).  Please check the database setup data.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cn.Close()
                     Exit Sub
                 End If
             End If

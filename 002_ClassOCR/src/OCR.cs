@@ -99,6 +99,7 @@ namespace ClassOCR
                 Bitmap bitmap = new Bitmap(filename);
                 FrameDimension frameDimensions = new FrameDimension(bitmap.FrameDimensionsList[0]);
                 noPages = bitmap.GetFrameCount(frameDimensions);
+                bitmap.Dispose();
                 
                 // An image that reports zero frames is treated as a single page.
                 if (noPages == -1 || noPages == 0) 
@@ -285,11 +286,14 @@ namespace ClassOCR
                 // the canvas is 200 pixels wider and taller than the region. For example, a
                 // 600x300 region gives an 800x500 canvas with the region drawn at (100,100).
                 Bitmap bitmap2 = new Bitmap((int)Math.Round((double)(e.Width + 200f)), (int)Math.Round((double)(e.Height + 200f)), PixelFormat.Format24bppRgb);
-                bitmap2.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
+                // A page without resolution (0) leaves the canvas without one too.
+                if (bitmap.HorizontalResolution > 0 && bitmap.VerticalResolution > 0)
+                    bitmap2.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
                 Graphics graphics = Graphics.FromImage(bitmap2);
                 graphics.Clear(Color.White);
                 Rectangle destRect = new Rectangle(100, 100, (int)Math.Round(e.Width), (int)Math.Round(e.Height));
                 graphics.DrawImage(bitmap, destRect, e, GraphicsUnit.Pixel);
+                bitmap.Dispose();
                 bitmap = (Bitmap)bitmap2.Clone();
                 bitmap2.Dispose();
                 graphics.Dispose();
@@ -333,6 +337,7 @@ namespace ClassOCR
                 string tessdataDir = _OCRTessdataDirectory;
                 if (!Directory.Exists(tessdataDir))
                 {
+                    bitmap.Dispose();
                     _OCRText = "";
                     return -1301;
                 }
@@ -384,6 +389,7 @@ namespace ClassOCR
                         Rectangle destRect = new Rectangle(0, 0, bitmap3.Width, bitmap3.Height);
                         Rectangle srcRect = new Rectangle(0, 0, bitmap.Width, bitmap.Height);
                         graphics2.DrawImage(bitmap, destRect, srcRect, GraphicsUnit.Pixel);
+                        bitmap.Dispose();
                         bitmap = (Bitmap)bitmap3.Clone();
                         bitmap.SetResolution(minRes, minRes);
                         bitmap3.Dispose();
@@ -393,6 +399,8 @@ namespace ClassOCR
                 }
 
                 written = false;
+                progress = 0;
+                counter = 0;
                 if (bitmap != null)
                     tesseract.DoOCR(bitmap, Rectangle.Empty);
 
@@ -404,6 +412,8 @@ namespace ClassOCR
                     donothing();
                 }
 
+                bitmap.Dispose();
+                rk.Close();
                 _OCRText = ocrtext;
                 return 0;
             }

@@ -95,8 +95,6 @@ Public Class FormPages
             End If
         End If
 
-        cmd = ""
-
     End Sub
 
 
@@ -133,7 +131,7 @@ Public Class FormPages
         'move DOWN selected page number
         Dim i As Integer = ListBox2.SelectedIndex
         loading = True
-        If i < ListBox2.Items.Count - 1 Then
+        If i > -1 And i < ListBox2.Items.Count - 1 Then
             Dim page As String = ListBox2.SelectedItem
             ' Inserting at i + 2 before removing index i lands the page at i + 1. With [1,2,3] and
             ' i = 0, the list becomes [1,2,1,3], then [2,1,3].
@@ -212,6 +210,7 @@ Public Class FormPages
         Dim k As Int32
         Dim page As String
         Dim selectedpage As String = ListBox2.SelectedItem
+        If selectedpage Is Nothing Then Exit Sub
         page = InputBox("Enter new location of page " & selectedpage & "  (between 1 - " & ListBox2.Items.Count & ")." & vbNewLine & "You may enter a '?' for last page.")
         If page <> "" Then
             loading = True
@@ -250,7 +249,6 @@ Public Class FormPages
             OpenFileDialog1.Multiselect = True
             OpenFileDialog1.Title = "Select a PDF File."
 
-            currentfilename = ""
             Dim RC As Windows.Forms.DialogResult
             RC = OpenFileDialog1.ShowDialog()
             If RC = System.Windows.Forms.DialogResult.OK Then
@@ -327,6 +325,7 @@ Public Class FormPages
 
         filename = savefilename_temp
         Dim deleted As Boolean = False
+        Dim doc1 As PDFFile = Nothing
         Try
             Cursor = Cursors.WaitCursor
 
@@ -335,7 +334,7 @@ Public Class FormPages
             ' 10, so it never goes past Maximum.
             ProgressBar1.Maximum = pages_array.GetUpperBound(0) + 2
 
-            Dim doc1 As PDFFile = PDFFile.FromFile(currentfilename)
+            doc1 = PDFFile.FromFile(currentfilename)
             doc2 = New PDFDocument
             doc2.SerialNumber = "YOUR-PDF4NET-SERIAL-NUMBER"
             For jj = 0 To pages_array.GetUpperBound(0)
@@ -378,6 +377,8 @@ Public Class FormPages
                     End If
                     Application.DoEvents()
                     File.Move(savefilename_temp, savefilename)
+                    ' The source now holds the new order, so the list no longer describes it.
+                    deleted = True
                     Application.DoEvents()
                 Catch ex As Exception
                     MessageBox.Show("****Error encountered saving file.  Make sure that the " & savefilename & " file is not open. Close the PDF Viewer." & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -392,8 +393,8 @@ Public Class FormPages
                     deleted = False
                 End Try
             End If
-            ' The list still holds page numbers of the source. After a save that dropped pages, OK
-            ' is disabled until a file is selected again.
+            ' The list still holds page numbers of the source. After a save that dropped pages or
+            ' replaced the source, OK is disabled until a file is selected again.
             If deleted = True Then
                 ButtonOK.Enabled = False
             End If
@@ -431,9 +432,9 @@ Public Class FormPages
             Else
                 ToolStripStatusLabelFilename.Text = currentfilename
             End If
-            If Not sourcedoc2 Is Nothing Then
-                sourcedoc2.Dispose()
-                sourcedoc2 = Nothing
+            If Not doc1 Is Nothing Then
+                doc1.Dispose()
+                doc1 = Nothing
             End If
 
             If Not doc2 Is Nothing Then
@@ -505,9 +506,9 @@ Public Class FormPages
         ' extension, through the desktop's opener.
         proc.StartInfo.FileName = "xdg-open"
         proc.StartInfo.Arguments = """" & currentfilename & """"
-        proc.Start()
-        ' A nonzero handle tells rearrangepages that a viewer may still be running.
-        handle_viewer = proc.Handle
+        ' A nonzero handle tells rearrangepages that a viewer may still be running; Start returns
+        ' False when no new process was started.
+        If proc.Start() Then handle_viewer = proc.Handle
         ' Keeps this form above the viewer window.
         Me.TopMost = True
     End Sub

@@ -110,8 +110,6 @@ Public Class FormPages
             End If
         End If
 
-        cmd = ""
-
         'define initial size
         PictureBox1.Width = 204
         PictureBox1.Height = 264
@@ -288,7 +286,7 @@ Public Class FormPages
 
     Private Sub ListBox2_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.Click
 
-        If ListBox2.Items.Count > 1 Then
+        If ListBox2.Items.Count > 1 And ListBox2.SelectedItems.Count = 1 Then
             Button3.Enabled = True
             Button4.Enabled = True
             Button1.Enabled = True
@@ -335,6 +333,8 @@ Public Class FormPages
 
         ButtonRotate.Enabled = True
         ButtonDelete.Enabled = True
+        ' With no page selected there is nothing to preview.
+        If ListBox2.SelectedIndex = -1 Then Exit Sub
 
 
         showimage()
@@ -389,6 +389,7 @@ Public Class FormPages
             ' 200 x 260 box gives ratio 0.0784 and a 200 x 259 thumbnail.
             ratio = Math.Min(PictureBox1.Width / page.Width, PictureBox1.Height / page.Height)
 
+            If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = page.GetThumbnailImage(page.Width * ratio, page.Height * ratio, Nothing, Nothing)
             page.Dispose()
         Catch ex As Exception
@@ -410,7 +411,7 @@ Public Class FormPages
 
                 selectitem = Val(ListBox2.SelectedItem) - 1
 
-                result = tiffinfopagebyindex(currentfilename, tifdata, ListBox2.SelectedItem - 1)
+                result = tiffinfopagebyindex(currentfilename, tifdata, selectitem)
                 xsize = tifdata.width
                 ysize = tifdata.length
                 vbitcount = tifdata.vbitcount
@@ -430,7 +431,11 @@ Public Class FormPages
                 End If
 
                 ' The bitmap is copied into a managed Bitmap so vimage can be freed right after.
-                img = New Bitmap(System.Drawing.Bitmap.FromHbitmap(vimage.hBitmap))
+                Using hbmp As Bitmap = System.Drawing.Bitmap.FromHbitmap(vimage.hBitmap)
+                    img = New Bitmap(hbmp)
+                End Using
+                ' 90, 180 and 270 are RotateFlipType 1, 2 and 3.
+                img.RotateFlip(arrayrotation(selectitem) \ 90)
 
                 'set DPI
                 img.SetResolution(xdpi, ydpi)
@@ -522,7 +527,6 @@ Public Class FormPages
             OpenFileDialog1.FilterIndex = 0
             OpenFileDialog1.Multiselect = True
             OpenFileDialog1.Title = "Select a TIFF File."
-            currentfilename = ""
             If ((OpenFileDialog1.ShowDialog() = DialogResult.OK)) Then
                 ' Only the first selected file is used even though Multiselect is on.
                 currentfilename = OpenFileDialog1.FileName
@@ -531,6 +535,8 @@ Public Class FormPages
 
                 tempfile = ""
 
+            Else
+                Exit Sub
             End If
 
 
@@ -642,9 +648,9 @@ Public Class FormPages
                 For j = 0 To ysize - 1
                     src = j * n
                     i = (ysize - j - 1) * vimage.buffwidth
-                    ' A 1 bpp row holds xsize / 8 bytes; source rows step by Stride, which is
-                    ' padded to 4 bytes.
-                    CopyData(dest + i, location + src, xsize / 8)
+                    ' A 1 bpp row holds (xsize + 7) \ 8 bytes; source rows step by Stride, which
+                    ' is padded to 4 bytes.
+                    CopyData(dest + i, location + src, (xsize + 7) \ 8)
                 Next j
 
                 vbitcount = 1
@@ -771,6 +777,7 @@ Public Class FormPages
                                 ButtonAbort.Enabled = False
                                 ProgressBar1.Visible = False
                                 ToolStripStatusLabelFilename.Text = "Aborted"
+                                Me.Cursor = Cursors.Default
 
                                 stopvar = False
                                 ButtonAbort.Enabled = False
@@ -939,6 +946,16 @@ Public Class FormPages
 
                         Application.DoEvents()
                         File.Move(savefilename_temp, savefilename)
+                        ' The source now holds the written pages in list order, turned: the list
+                        ' and the rotations start anew from it.
+                        loading = True
+                        ListBox2.Items.Clear()
+                        For i = 1 To k
+                            ListBox2.Items.Add(i)
+                        Next
+                        loading = False
+                        nrpages = k
+                        Array.Clear(arrayrotation, 0, 99999)
 
                         Application.DoEvents()
                     Catch ex As Exception
@@ -1005,7 +1022,7 @@ Public Class FormPages
             End Try
 
         Catch ex As Exception
-            MsgBox(MessageBox.Show("****Error " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error))
+            MessageBox.Show("****Error " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -1138,6 +1155,7 @@ Public Class FormPages
     Private Sub ButtonRotate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRotate.Click
 
 
+        If ListBox2.SelectedIndex = -1 Then Exit Sub
         ' Opens the menu just below the button, in form coordinates.
         ContextMenuRotate.Show(Me, New Point(ButtonRotate.Left, ButtonRotate.Top + ButtonRotate.Height + 4))
 
@@ -1188,6 +1206,7 @@ Public Class FormPages
         Dim thevalue As String
 
         thevalue = ListBox2.SelectedItem
+        If thevalue Is Nothing Then Exit Sub
 
         ' Toggles the " DEL" mark on the selected entry; Val restores the plain number, e.g. "4
         ' DEL" becomes 4.

@@ -50,11 +50,12 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
+        ''' <summary>Read as OLE DB reads it: a quoted value may hold ";" and "=".</summary>
         Private Shared Function Parse(ByVal s As String) As Dictionary(Of String, String)
             Dim settings As New Dictionary(Of String, String)
-            For Each part As String In s.Split(";"c)
-                Dim eq As Integer = part.IndexOf("="c)
-                If eq > 0 Then settings(part.Substring(0, eq).Trim.ToLower) = part.Substring(eq + 1).Trim.Trim(""""c)
+            Dim builder As New DbConnectionStringBuilder() With {.ConnectionString = s}
+            For Each key As String In builder.Keys
+                settings(key.ToLower) = CStr(builder(key))
             Next
             Return settings
         End Function

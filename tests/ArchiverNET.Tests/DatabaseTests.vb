@@ -169,10 +169,12 @@ Public Class DatabaseTests
         Answer("OK")
         OpenDatabase("", docs)
         FieldSettings(2, "Default", "x")
+        ' A name with a dot in it is listed whole.
+        File.Copy(Path.Combine(specs, "docs.db.xml"), Path.Combine(specs, "my.docs.db.xml"))
         Dim databases As New ArchiverNET.FormDatabases
         databases.Show()
         Dim list As ListBox = GetField(databases, "ListBox1")
-        Assert.Equal("docs,Other", String.Join(",", list.Items.Cast(Of String)))
+        Assert.Equal({"Other", "docs", "my.docs"}, list.Items.Cast(Of String).OrderBy(Function(n) n, StringComparer.Ordinal))
         list.SelectedItem = "docs"
         Answer("archive|OK", "OK")
         Click(databases, "ButtonAlias_Click")
@@ -222,6 +224,19 @@ Public Class DatabaseTests
         Answer()
         OpenDatabase(Path.Combine(specs, "docs.db.xml"), "")
         Assert.Equal("2,1,3", G("fieldsequencex"))
+
+        ' Clear empties every setting of the field, Match too.
+        Dim match As TextBox = GetField(setup, "TextBoxMatch")
+        match.Text = "x"
+        Answer("Yes")
+        Click(setup, "ButtonClear_Click")
+        Assert.Equal("", match.Text)
+        ' Closing with edits asks; after Cancel the next close asks again.
+        Answer("Cancel")
+        setup.Close()
+        Answer("No")
+        setup.Close()
+        Assert.Contains("save the changes", Seen(0))
         setup.Dispose()
     End Sub
 
@@ -248,9 +263,10 @@ Public Class DatabaseTests
         Using fs As New FileStream(spec, FileMode.Create)
             Call New System.Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(fs, h)
         End Using
-        Answer("secret|Continue")
+        ' A ";" in the password stays part of it.
+        Answer("se;cret|Continue")
         OpenDatabase(spec, "")
-        Assert.EndsWith("Password=secret", G("connection_string"))
+        Assert.EndsWith("Password=""se;cret""", G("connection_string"))
         Assert.Equal("DOCS", G("tablename"))
     End Sub
 
@@ -312,16 +328,22 @@ Public Class DatabaseTests
         main.Show()
         ' A click on the first record's cell, then Select and Close.
         Dim clicker As New Timer With {.Interval = 100}
+        Dim outside As String = Nothing
         AddHandler clicker.Tick, Sub()
                                      Dim lookup As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal And TypeOf f Is ArchiverNET.FormDBlookup)
                                      If lookup Is Nothing Then Exit Sub
                                      clicker.Stop()
-                                     Dim cell As Rectangle = CType(GetField(lookup, "DataGrid1"), DataGrid).GetCellBounds(0, 0)
+                                     ' First a click below the only record, which selects nothing.
+                                     Dim grid As DataGrid = GetField(lookup, "DataGrid1")
+                                     Invoke(lookup, "DataGrid1_MouseDown", lookup, New MouseEventArgs(MouseButtons.Left, 1, grid.Width - 3, grid.Height - 3, 0))
+                                     outside = CStr(lookup.Tag)
+                                     Dim cell As Rectangle = grid.GetCellBounds(0, 0)
                                      Invoke(lookup, "DataGrid1_MouseDown", lookup, New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0))
                                  End Sub
         clicker.Start()
         Answer("Select and Close")
         Invoke(main, "entrybox_Enter", Box(main, "Entry1"), EventArgs.Empty)
+        Assert.Equal("", outside)
         Assert.Equal("first", Box(main, "Entry1").Text)
         Assert.True(main.Enabled)
 
@@ -340,5 +362,104 @@ Public Class DatabaseTests
         Assert.True(main.Enabled)
         viewer.Dispose()
         main.Dispose()
+    End Sub
+
+    <Fact>
+    Sub A4_SetupFilesThatCannotBeWrittenAreReported()
+        Answer("OK")
+        OpenDatabase("", docs)
+        SetG("drives", Environment.GetLogicalDrives())
+        Dim setup As New ArchiverNET.FormSetup
+        setup.Show()
+        ' A folder where each file should go.
+        Dim blocked() As String = {Path.Combine(Application.StartupPath, "Setup1.resx"), Path.Combine(Application.StartupPath, "Setup2.resx")}
+        For Each b As String In blocked
+            File.Delete(b)
+            Directory.CreateDirectory(b)
+        Next
+        Try
+            Answer("OK")
+            Click(setup, "ButtonSetupSave_Click")
+            Assert.StartsWith("Error", Seen.Single())
+            Answer("OK", "OK")
+            Click(setup, "ButtonSave3_Click")
+            Assert.StartsWith("Error", Seen.Last())
+            Assert.Equal(DialogResult.None, setup.DialogResult)
+        Finally
+            For Each b As String In blocked
+                Directory.Delete(b)
+            Next
+            setup.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Sub BatchIndexingStoresValuesAsTheyAreAndRecyclesWhatWasCopied()
+        ' BATCH is keyed by the file's base name.
+        Dim batch As String = Path.Combine(dir, "batch.mdb")
+        Run(batch, "CREATE TABLE BATCH (NAME VARCHAR(50) PRIMARY KEY, FILEPATH TEXT)")
+        Using fs As New FileStream(Path.Combine(specs, "batch_1.fxml"), FileMode.Create)
+            Call New System.Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(fs, New Hashtable From {{"Default", "[BASENAME]"}})
+        End Using
+        Answer()
+        OpenDatabase("", batch)
+        Dim source As String = Path.Combine(dir, "in"), dest As String = Path.Combine(dir, "out")
+        Directory.CreateDirectory(source)
+        Directory.CreateDirectory(dest)
+        File.WriteAllText(Path.Combine(source, "O'Brien.tif"), "a")
+        File.WriteAllText(Path.Combine(source, "Smith.tif"), "b")
+        ' The file indexed first cannot be copied: its name is taken in the destination.
+        Dim files() As String = Directory.GetFiles(source)
+        File.WriteAllText(Path.Combine(dest, Path.GetFileName(files(0))), "taken")
+        Dim form As New ArchiverNET.BatchIndexing
+        form.Show()
+        CType(GetField(form, "LabelSourceDir"), Label).Text = source
+        CType(GetField(form, "LabelDestDir"), Label).Text = dest
+        CType(GetField(form, "CheckBoxSubfolders"), CheckBox).Checked = False
+        CType(GetField(form, "CheckBoxDelete"), CheckBox).Checked = True
+        Answer("OK", "OK")
+        form.run_batchprocess()
+        Assert.Contains("Error copying", Seen(0))
+        Assert.True(File.Exists(files(0)))
+        Assert.False(File.Exists(files(1)))
+        Using cn As New SqliteConnection("Data Source=" & batch)
+            cn.Open()
+            Using cmd As New SqliteCommand("SELECT COUNT(*) FROM BATCH WHERE NAME = 'O''Brien'", cn)
+                Assert.Equal(1L, cmd.ExecuteScalar())
+            End Using
+        End Using
+        Answer("No")
+        form.Close()
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Sub ImportStoresValuesAsTheyAreAndReportsWhatFails()
+        Answer("OK")
+        OpenDatabase("", docs)
+        Dim tab As String = Path.Combine(dir, "import.txt")
+        File.WriteAllLines(tab, {"O'Brien" & vbTab & "/x/a.tif", "Smith" & vbTab & "/x/b.tif"})
+        Answer(tab & "|Open")
+        Dim import As New ArchiverNET.FormImport
+        import.Show()
+        Dim columns() As ComboBox = GetField(import, "cbo")
+        columns(1).SelectedIndex = 1
+        columns(2).SelectedIndex = 2
+        Answer("Yes", "Yes", "OK")
+        Click(import, "ButtonImport_Click")
+        Assert.Contains("Done", Seen(2))
+        Assert.Equal("/x/a.tif", Rows("SELECT FILEPATH FROM DOCS WHERE TITLE = 'O''Brien'"))
+        ' The same titles again, now that titles must differ: the update fails.
+        Run(docs, "CREATE UNIQUE INDEX TITLES ON DOCS (TITLE)")
+        Answer("Yes", "Yes", "OK")
+        Click(import, "ButtonImport_Click")
+        Assert.Contains("Error posting", Seen(2))
+        ' A table that is not there.
+        SetG("tablename", "MISSING")
+        Answer("Yes", "Yes", "OK")
+        Click(import, "ButtonImport_Click")
+        Assert.StartsWith("Error", Seen(2))
+        Assert.Equal(3, Seen.Count)
+        import.Dispose()
     End Sub
 End Class

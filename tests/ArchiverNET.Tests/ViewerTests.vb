@@ -278,6 +278,10 @@ Public Class ViewerTests
         Dim five As String = Path.Combine(dir, "five.tif")
         WriteTiff(five, 84, Page("ONE"), Page("TWO"), Page("THREE"), Page("FOUR"), Page("FIVE"))
         viewer.openfile2(five)
+        ' The thumbnails are spaced for the window's own height.
+        Dim laidout As Point = CType(GetField(viewer, "Page5"), Control).Location
+        viewer.sizethumbnailwindow()
+        Assert.Equal(laidout, CType(GetField(viewer, "Page5"), Control).Location)
         Menu("LastPageToolStripMenuItem")
         Menu("ShowThumbnailsToggleToolStripMenuItem")
         Dim slot As Integer = Enumerable.Range(1, 5).First(Function(n) CType(GetField(viewer, "LabelPage" & n), Label).Text = "5")
@@ -285,6 +289,41 @@ Public Class ViewerTests
         Assert.Equal(thumb.Top - 2, CType(GetField(viewer, "marker2"), Control).Top)
         Invoke(viewer, "Page1_Click", thumb, EventArgs.Empty)
         Assert.Equal(4, CurrentPage())
+    End Sub
+
+    <Fact>
+    Sub A9_AJpegOpensAndAnUnreadableFileLeavesNoBrokenPage()
+        Dim jpeg As String = Path.Combine(dir, "photo.jpeg")
+        Page("JPEG PAGE").Save(jpeg, Imaging.ImageFormat.Jpeg)
+        viewer.openfile2(jpeg)
+        Assert.Empty(Seen)
+        Assert.Equal(New Size(800, 600), CType(StartTests.G("img"), Bitmap).Size)
+        Dim broken As String = Path.Combine(dir, "broken.png")
+        File.WriteAllText(broken, "not an image")
+        Answer("OK")
+        viewer.openfile2(broken)
+        Assert.Contains("Cannot open the file", Seen(0))
+        Answer()
+        Menu("ZoomInToolStripMenuItem")
+        Assert.Empty(Seen)
+    End Sub
+
+    <Fact>
+    Sub A12_AClickWithoutADragSelectsNothingAndAFailedCropIsReported()
+        Menu("ToolStripButtonActual")
+        Dim picture As PictureBox = GetField(viewer, "PictureBox2")
+        DatabaseTests.SetG("op_action", "")
+        ' A selection made before, then a click at one point.
+        SetField(viewer, "rect", New Rectangle(0, 0, 200, 100))
+        Invoke(viewer, "PictureBox2_MouseDown", picture, New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0))
+        Invoke(viewer, "PictureBox2_MouseUp", picture, New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0))
+        Dim confirm As ContextMenuStrip = GetField(viewer, "ContextMenuConfirmCrop")
+        Assert.False(confirm.Visible)
+        confirm.Hide()
+        ' Copying that empty selection fails, and says so.
+        Answer("OK")
+        Menu("CopySectionClipboardToolStripMenuItem")
+        Assert.Contains("Error", Seen(0))
     End Sub
 
     <Fact>
@@ -325,6 +364,8 @@ Public Class ViewerTests
         SetField(viewer, "lastMousex", shown \ 2)
         SetField(viewer, "lastMouseY", shown \ 4)
         Menu("CopyOrCropSelectedRectangleToolStripMenuItem")
+        ' The crop is a page of its own: paging no longer reaches the file.
+        Assert.False(CType(GetField(viewer, "ToolStripButtonNext"), ToolStripItem).Enabled)
         Dim pdf As String = Path.Combine(dir, "crop.pdf")
         Answer(pdf & "|Save")
         Menu("ConvertCurrentPageToPDFToolStripMenuItem")

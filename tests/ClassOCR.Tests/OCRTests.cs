@@ -63,6 +63,9 @@ namespace ClassOCR.Tests
         [DllImport("libtifftek2.so")] static extern void tiffsetxyresolution(int x, int y, int unit);
         [DllImport("libtifftek2.so")] static extern int savetifpage(string file, ref imgdes image, int cmp, int page);
 
+        // The resolution Tiff writes; 0 writes none.
+        int resolution = 200;
+
         // A multi-page TIFF written through the TIFF stand-in (rows bottom-up, B,G,R).
         string Tiff(params Bitmap[] pages)
         {
@@ -80,7 +83,7 @@ namespace ClassOCR.Tests
                     Marshal.Copy(row, 0, new IntPtr(img.ibuff + (bmp.Height - 1 - y) * img.buffwidth), row.Length);
                 }
                 bmp.UnlockBits(data);
-                tiffsetxyresolution(200, 200, 2);
+                tiffsetxyresolution(resolution, resolution, 2);
                 Assert.Equal(0, savetifpage(file, ref img, 81, p == 0 ? -1 : 0));
                 freeimage(ref img);
             }
@@ -135,6 +138,16 @@ namespace ClassOCR.Tests
             ocr._AccuracyPlus = true;
             Assert.Equal(0, ocr.OCR_Read());
             Assert.Contains("IN MEMORY", ocr._OCRText);
+        }
+
+        [Fact]
+        public void C1_ReadsARegionOfAPageWithoutResolution()
+        {
+            resolution = 0;
+            var ocr = Reader(Tiff(Page(("LOWER TEXT", 600))));
+            ocr._RectanglePixels = new RECT { x = 50, y = 550, width = 600, height = 120 };
+            Assert.Equal(0, ocr.OCR_Read());
+            Assert.Contains("LOWER TEXT", ocr._OCRText);
         }
 
         [Fact]

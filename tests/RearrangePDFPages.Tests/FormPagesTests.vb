@@ -151,6 +151,40 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
+    Sub P1_AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
+        ' Under the test runner the first argument is the test assembly, a file that exists.
+        Using started As New RearrangePDFPages.FormPages
+            started.Show()
+            Assert.Equal(Environment.GetCommandLineArgs()(1), GetField(started, "cmd"))
+        End Using
+        Answer("Cancel")
+        Click(form, "ButtonSelectFile_Click")
+        Dim output As String = Path.Combine(dir, "out.pdf")
+        Answer(output & "|Save")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal("1,2,3,4", Pages(output))
+    End Sub
+
+    <Fact>
+    Sub P2_MovesWithNoPageSelectedDoNothing()
+        ListBox.ClearSelected()
+        Click(form, "Button3_Click")
+        Click(form, "Button1_Click_1")
+        Assert.Equal("1,2,3,4", List())
+        Assert.Empty(Seen)
+    End Sub
+
+    <Fact>
+    Sub P3_AfterReplacingTheSourceOKWaitsForTheFileAgain()
+        SelectOnly(0)
+        Click(form, "Button3_Click")
+        Answer("Save", "Yes")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal("2,1,3,4", Pages(source))
+        Assert.False(CType(GetField(form, "ButtonOK"), Button).Enabled)
+    End Sub
+
+    <Fact>
     Sub P1_NonPdfFileGivesTheCodesMessage()
         Dim text As String = Path.Combine(dir, "note.pdf")
         File.WriteAllText(text, "not a pdf")

@@ -180,6 +180,52 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
+    Sub T1_AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
+        ' Under the test runner the first argument is the test assembly, a file that exists.
+        Using started As New RearrangeTIFFPages.FormPages
+            started.Show()
+            Assert.Equal(Environment.GetCommandLineArgs()(1), GetField(started, "cmd"))
+        End Using
+        Answer("Cancel")
+        Click(form, "ButtonSelectFile_Click")
+        Assert.Equal("1,2,3", List())
+        Dim output As String = Path.Combine(dir, "out.tif")
+        Answer(output & "|Save")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal(3, TiffPages(output))
+    End Sub
+
+    <Fact>
+    Sub T4_MovesAndDeleteNeedOneSelectedPage()
+        ListBox.SetSelected(0, True)
+        ListBox.SetSelected(1, True)
+        Click(form, "ListBox2_Click1")
+        Assert.False(CType(GetField(form, "Button3"), Button).Enabled)
+        ListBox.ClearSelected()
+        Click(form, "ListBox2_Click1")
+        Assert.False(CType(GetField(form, "Button1"), Button).Enabled)
+        Click(form, "ButtonDelete_Click")
+        Assert.Equal("1,2,3", List())
+        Assert.Empty(Seen)
+    End Sub
+
+    <Fact>
+    Sub T5_AfterSavingOverTheSourceTheListIsTheNewFile()
+        SelectOnly(0)
+        Click(form, "ClockwiseToolStripMenuItem_Click")
+        Click(form, "Button3_Click")                      ' 2,1,3
+        Answer("Save", "Yes")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal("1,2,3", List())
+        Assert.Equal("120x80 1bit comp4 200x200dpi", Info(source, 1))
+        ' Saving again writes the file as it now is.
+        Answer("Save", "Yes")
+        Click(form, "ButtonOK_Click")
+        Assert.Equal("100x60 8bit comp1 150x150dpi", Info(source, 0))
+        Assert.Equal("120x80 1bit comp4 200x200dpi", Info(source, 1))
+    End Sub
+
+    <Fact>
     Sub T6_HelpShowsTheSteps()
         Answer("OK")
         Click(form, "ButtonHelp_Click")
