@@ -419,11 +419,13 @@ Partial Public Class FormViewer
                 rez_y = imgx.VerticalResolution / 100
 
                 ' The old image is released before it is replaced with a copy of the selected
+                ' frame, made as a new bitmap: libgdiplus clones a multi-frame image at its first
                 ' frame.
                 If Not (img Is Nothing) Then
                     img.Dispose()
                 End If
-                img = imgx.Clone
+                img = New Bitmap(imgx)
+                img.SetResolution(imgx.HorizontalResolution, imgx.VerticalResolution)
             End If
 
             System.Windows.Forms.Application.DoEvents()

@@ -116,7 +116,9 @@ Partial Public Class FormViewer
                             gr2.DrawImage(imgx, rdest2, rsrc2, GraphicsUnit.Pixel)
                             gr2.Dispose()
                         Else
-                            bmp = CType(imgx.Clone(), Bitmap)
+                            ' A new bitmap of the selected frame: libgdiplus clones a multi-frame
+                            ' image at its first frame.
+                            bmp = New Bitmap(imgx)
                         End If
                         xres = CInt(imgx.HorizontalResolution / 100)
                         yres = CInt(imgx.VerticalResolution / 100)

@@ -292,6 +292,35 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Sub A9_EachThumbnailOfAMultiFrameGifShowsItsOwnFrame()
+        ' An 8x8 GIF of two frames, black then white; each pixel is coded as Clear, colour (3 bits).
+        Dim gif As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("GIF89a"))
+        gif.AddRange({8, 0, 8, 0, &H80, 0, 0, 0, 0, 0, 255, 255, 255})
+        For Each colour As Integer In {0, 1}
+            Dim bits As New List(Of Boolean)
+            For Each c As Integer In Enumerable.Repeat({4, colour}, 64).SelectMany(Function(p) p).Concat({5})
+                bits.AddRange(Enumerable.Range(0, 3).Select(Function(i) (c >> i And 1) = 1))
+            Next
+            Dim data() As Byte = Enumerable.Range(0, (bits.Count + 7) \ 8).Select(Function(n) CByte(Enumerable.Range(0, 8).Where(Function(j) n * 8 + j < bits.Count AndAlso bits(n * 8 + j)).Sum(Function(j) 1 << j))).ToArray()
+            gif.AddRange({&H2C, 0, 0, 0, 0, 8, 0, 8, 0, 0, 2, CByte(data.Length)})
+            gif.AddRange(data)
+            gif.Add(0)
+        Next
+        gif.Add(&H3B)
+        Dim file As String = Path.Combine(dir, "frames.gif")
+        IO.File.WriteAllBytes(file, gif.ToArray())
+        viewer.openfile2(file)
+        If Not CType(GetField(viewer, "GroupBoxThumbnails"), Control).Visible Then Menu("ShowThumbnailsToggleToolStripMenuItem")
+        Dim first As Bitmap = CType(GetField(viewer, "Page1"), PictureBox).Image
+        Dim second As Bitmap = CType(GetField(viewer, "Page2"), PictureBox).Image
+        Assert.Equal(Color.Black.ToArgb(), first.GetPixel(first.Width \ 2, first.Height \ 2).ToArgb())
+        Assert.Equal(Color.White.ToArgb(), second.GetPixel(second.Width \ 2, second.Height \ 2).ToArgb())
+        ' The second page is the second frame too.
+        Menu("ToolStripButtonNext")
+        Assert.Equal(Color.White.ToArgb(), CType(StartTests.G("img"), Bitmap).GetPixel(4, 4).ToArgb())
+    End Sub
+
+    <Fact>
     Sub A9_AJpegOpensAndAnUnreadableFileLeavesNoBrokenPage()
         Dim jpeg As String = Path.Combine(dir, "photo.jpeg")
         Page("JPEG PAGE").Save(jpeg, Imaging.ImageFormat.Jpeg)
