@@ -432,6 +432,10 @@ Public Class FormPages
             Else
                 ToolStripStatusLabelFilename.Text = currentfilename
             End If
+            If Not sourcedoc2 Is Nothing Then
+                sourcedoc2.Dispose()
+                sourcedoc2 = Nothing
+            End If
             If Not doc1 Is Nothing Then
                 doc1.Dispose()
                 doc1 = Nothing

@@ -417,6 +417,12 @@ Public Class DatabaseTests
         CType(GetField(form, "LabelDestDir"), Label).Text = dest
         CType(GetField(form, "CheckBoxSubfolders"), CheckBox).Checked = False
         CType(GetField(form, "CheckBoxDelete"), CheckBox).Checked = True
+        ' A source folder that is not there is reported.
+        CType(GetField(form, "LabelSourceDir"), Label).Text = Path.Combine(dir, "missing")
+        Answer("OK")
+        form.run_batchprocess()
+        Assert.Contains("Error processing", Seen.Single())
+        CType(GetField(form, "LabelSourceDir"), Label).Text = source
         Answer("OK", "OK")
         form.run_batchprocess()
         Assert.Contains("Error copying", Seen(0))
