@@ -29,9 +29,10 @@ Public Class FormDemo
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         'activate browser 
         Dim helpproc As New Process
-        ' Starting the link text as a file name opens it with the shell's default handler. Close
-        ' releases only the Process object.
-        helpproc.StartInfo.FileName = LinkLabel1.Text
+        ' The link text is handed to the desktop's opener, xdg-open, as a web address, so the
+        ' default browser opens it. Close releases only the Process object.
+        helpproc.StartInfo.FileName = "xdg-open"
+        helpproc.StartInfo.Arguments = """http://" & LinkLabel1.Text & """"
         helpproc.Start()
         helpproc.Close()
     End Sub
@@ -217,8 +218,10 @@ Public Class FormDisappearing
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
         g.DrawPath(p, r)
-        g.FillPath(New SolidBrush(Me.colorselection), r)
+        Dim brush As New SolidBrush(Me.colorselection)
+        g.FillPath(brush, r)
 
+        brush.Dispose()
         r.Dispose()
         p.Dispose()
         g.Dispose()
