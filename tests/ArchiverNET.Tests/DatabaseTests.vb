@@ -254,24 +254,10 @@ Public Class DatabaseTests
         Assert.Equal("DOCS", G("tablename"))
         Assert.Contains("exceeded 200", Seen(1))
         Assert.Equal(201, G("nrrecords"))
-        ' The notice's link goes to the desktop's opener: an xdg-open first on the PATH notes it.
-        Dim marker As String = Path.Combine(dir, "opened.txt")
-        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & marker & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(dir, "xdg-open") & """").WaitForExit()
-        Dim path0 As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & path0)
+        ' The notice's link goes to the desktop's opener.
         Dim demo As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) TypeOf f Is ArchiverNET.FormDemo)
-        Try
-            Invoke(demo, "LinkLabel1_LinkClicked", demo, New LinkLabelLinkClickedEventArgs(Nothing))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", path0)
-            demo.Close()
-        End Try
-        For i As Integer = 1 To 50
-            If File.Exists(marker) AndAlso File.ReadAllText(marker) <> "" Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal("http://" & CStr(G("url")), File.ReadAllText(marker).Trim)
+        Assert.Equal("http://" & CStr(G("url")), Opened(dir, Sub() Invoke(demo, "LinkLabel1_LinkClicked", demo, New LinkLabelLinkClickedEventArgs(Nothing))))
+        demo.Close()
     End Sub
 
     <Fact>

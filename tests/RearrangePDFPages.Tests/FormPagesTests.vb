@@ -127,22 +127,7 @@ Public Class FormPagesTests
 
     <Fact>
     Sub P4_ViewFileHandsTheFileToTheOpenerAndSavingOverItStillWorks()
-        ' An xdg-open first on the PATH notes what it is given.
-        Dim marker As String = Path.Combine(dir, "opened.txt")
-        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & marker & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(dir, "xdg-open") & """").WaitForExit()
-        Dim path0 As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & path0)
-        Try
-            Click(form, "Button2_Click")
-        Finally
-            Environment.SetEnvironmentVariable("PATH", path0)
-        End Try
-        For i As Integer = 1 To 50
-            If File.Exists(marker) AndAlso File.ReadAllText(marker) <> "" Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal(source, File.ReadAllText(marker).Trim)
+        Assert.Equal(source, Opened(dir, Sub() Click(form, "Button2_Click")))
         SelectOnly(0)
         Click(form, "ButtonDeleteSelected_Click")
         Answer("Save", "Yes")

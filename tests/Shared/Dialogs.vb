@@ -106,4 +106,25 @@ Public Module Dialogs
     Public Sub Click(o As Object, handler As String)
         Invoke(o, handler, o, EventArgs.Empty)
     End Sub
+
+    ''' <summary>
+    ''' Runs action with an xdg-open first on the PATH that notes what it is given; returns that.
+    ''' </summary>
+    Public Function Opened(folder As String, action As Action) As String
+        Dim marker As String = Path.Combine(folder, "opened.txt")
+        File.WriteAllText(Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & marker & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(folder, "xdg-open") & """").WaitForExit()
+        Dim path0 As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & path0)
+        Try
+            action()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+        End Try
+        For i As Integer = 1 To 50
+            If File.Exists(marker) AndAlso File.ReadAllText(marker) <> "" Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return File.ReadAllText(marker).Trim
+    End Function
 End Module
