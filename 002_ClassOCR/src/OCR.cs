@@ -12,7 +12,6 @@ using Microsoft.VisualBasic.CompilerServices;
 
 namespace ClassOCR
 {
-    // Định nghĩa cấu trúc
     public struct RECT
     {
         public double x;
@@ -45,7 +44,6 @@ namespace ClassOCR
     /// </summary>
     public class OCR
     {
-        // Khai báo các trường
         public Bitmap Sourcebitmap;
         public string _RegistrationCode;
         public Open _OpenFile;
@@ -67,7 +65,6 @@ namespace ClassOCR
         private RegistryKey rk;
         private int counter;
 
-        // Khai báo P/Invoke
         [DllImport("gdi32", EntryPoint = "SetBkMode", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
         private static extern int SetBkMode(int hdc, int nBkMode);
 
@@ -77,7 +74,6 @@ namespace ClassOCR
         [DllImport("kernel32", EntryPoint = "RtlMoveMemory", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
         private static extern void CopyBitmaptoVicImage(int des, IntPtr src, int cnt);
 
-        // Hàm khởi tạo
         public OCR()
         {
             _LimitedCharacterset = "";
@@ -87,7 +83,6 @@ namespace ClassOCR
             sourcefilename = "";
         }
 
-        // Các phương thức
         public int GetPages(string filename)
         {
             try
@@ -107,7 +102,7 @@ namespace ClassOCR
                 
                 return noPages;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 return -2001;
             }
@@ -172,7 +167,7 @@ namespace ClassOCR
         /// </summary>
         public int OCR_Read()
         {
-            RectangleF e = new RectangleF();
+            RectangleF region = new RectangleF();
 
             // A blank or missing code leaves the demo watermark on. A code that fails the check
             // returns its error and no text.
@@ -222,7 +217,7 @@ namespace ClassOCR
                     // that a new bitmap has on Windows.
                     bitmap.SetResolution(Sourcebitmap.HorizontalResolution > 0 ? Sourcebitmap.HorizontalResolution : 96, Sourcebitmap.VerticalResolution > 0 ? Sourcebitmap.VerticalResolution : 96);
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
                     _OCRText = "";
                     return -1302;
@@ -249,7 +244,7 @@ namespace ClassOCR
                         bitmap.SelectActiveFrame(frameDimensions, pageNumber - 1);
                     }
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
                     _OCRText = "";
                     return -1011;
@@ -267,35 +262,35 @@ namespace ClassOCR
             // rectangle has a positive width, the whole page is read.
             if (_RectangleInches.width > 0)
             {
-                e.X = (float)(_RectangleInches.x * bitmap.HorizontalResolution);
-                e.Y = (float)(_RectangleInches.y * bitmap.VerticalResolution);
-                e.Width = (float)(_RectangleInches.width * bitmap.HorizontalResolution);
-                e.Height = (float)(_RectangleInches.height * bitmap.VerticalResolution);
+                region.X = (float)(_RectangleInches.x * bitmap.HorizontalResolution);
+                region.Y = (float)(_RectangleInches.y * bitmap.VerticalResolution);
+                region.Width = (float)(_RectangleInches.width * bitmap.HorizontalResolution);
+                region.Height = (float)(_RectangleInches.height * bitmap.VerticalResolution);
             }
             else if (_RectanglePixels.width > 0)
             {
-                e.X = (float)_RectanglePixels.x;
-                e.Y = (float)_RectanglePixels.y;
-                e.Width = (float)_RectanglePixels.width;
-                e.Height = (float)_RectanglePixels.height;
+                region.X = (float)_RectanglePixels.x;
+                region.Y = (float)_RectanglePixels.y;
+                region.Width = (float)_RectanglePixels.width;
+                region.Height = (float)_RectanglePixels.height;
             }
 
-            if (e.Width > 0)
+            if (region.Width > 0)
             {
                 // The crop is drawn onto a white canvas with a 100-pixel margin on every side, so
                 // the canvas is 200 pixels wider and taller than the region. For example, a
                 // 600x300 region gives an 800x500 canvas with the region drawn at (100,100).
-                Bitmap bitmap2 = new Bitmap((int)Math.Round((double)(e.Width + 200f)), (int)Math.Round((double)(e.Height + 200f)), PixelFormat.Format24bppRgb);
+                Bitmap canvas = new Bitmap((int)Math.Round(region.Width + 200f), (int)Math.Round(region.Height + 200f), PixelFormat.Format24bppRgb);
                 // A page without resolution (0) leaves the canvas without one too.
                 if (bitmap.HorizontalResolution > 0 && bitmap.VerticalResolution > 0)
-                    bitmap2.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
-                Graphics graphics = Graphics.FromImage(bitmap2);
+                    canvas.SetResolution(bitmap.HorizontalResolution, bitmap.VerticalResolution);
+                Graphics graphics = Graphics.FromImage(canvas);
                 graphics.Clear(Color.White);
-                Rectangle destRect = new Rectangle(100, 100, (int)Math.Round(e.Width), (int)Math.Round(e.Height));
-                graphics.DrawImage(bitmap, destRect, e, GraphicsUnit.Pixel);
+                Rectangle destRect = new Rectangle(100, 100, (int)Math.Round(region.Width), (int)Math.Round(region.Height));
+                graphics.DrawImage(bitmap, destRect, region, GraphicsUnit.Pixel);
                 bitmap.Dispose();
-                bitmap = (Bitmap)bitmap2.Clone();
-                bitmap2.Dispose();
+                bitmap = (Bitmap)canvas.Clone();
+                canvas.Dispose();
                 graphics.Dispose();
             }
 
@@ -378,23 +373,22 @@ namespace ClassOCR
                 // it is less than 10 inches wide. Wider images are left alone.
                 if (bitmap.HorizontalResolution < minRes && _AccuracyPlus)
                 {
-                    bool flag = bitmap.Width / bitmap.HorizontalResolution < 10f;
-                    if (flag)
+                    if (bitmap.Width / bitmap.HorizontalResolution < 10f)
                     {
                         // The scale brings the image to 320 dpi. At 200 dpi the scale is 1.6, so a
                         // 1700-pixel width becomes 2720 pixels.
                         float scale = minRes / bitmap.HorizontalResolution;
-                        Bitmap bitmap3 = new Bitmap((int)Math.Round((double)(bitmap.Width * scale)), (int)Math.Round((double)(bitmap.Height * scale)), PixelFormat.Format24bppRgb);
-                        Graphics graphics2 = Graphics.FromImage(bitmap3);
-                        Rectangle destRect = new Rectangle(0, 0, bitmap3.Width, bitmap3.Height);
+                        Bitmap scaled = new Bitmap((int)Math.Round(bitmap.Width * scale), (int)Math.Round(bitmap.Height * scale), PixelFormat.Format24bppRgb);
+                        Graphics graphics = Graphics.FromImage(scaled);
+                        Rectangle destRect = new Rectangle(0, 0, scaled.Width, scaled.Height);
                         Rectangle srcRect = new Rectangle(0, 0, bitmap.Width, bitmap.Height);
-                        graphics2.DrawImage(bitmap, destRect, srcRect, GraphicsUnit.Pixel);
+                        graphics.DrawImage(bitmap, destRect, srcRect, GraphicsUnit.Pixel);
                         bitmap.Dispose();
-                        bitmap = (Bitmap)bitmap3.Clone();
+                        bitmap = (Bitmap)scaled.Clone();
                         bitmap.SetResolution(minRes, minRes);
-                        bitmap3.Dispose();
-                        bitmap3 = null;
-                        graphics2.Dispose();
+                        scaled.Dispose();
+                        scaled = null;
+                        graphics.Dispose();
                     }
                 }
 
@@ -417,7 +411,7 @@ namespace ClassOCR
                 _OCRText = ocrtext;
                 return 0;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 if (bitmap != null)
                 {
@@ -450,9 +444,9 @@ namespace ClassOCR
         {
             try
             {
-                string[] array = new string[1000];
-                int num = 0;
-                int num2 = 0;
+                string[] lines = new string[1000];
+                int slot = 0;
+                int blankLines = 0;
                 int lineNumber = 0;
                 int top = 9999;
                 int height = 0;
@@ -462,12 +456,12 @@ namespace ClassOCR
                     if (lineNumber < m_words[i].LineIndex)
                     {
                         // If a new line starts more than two line-heights below the top of the
-                        // previous line, a blank line is inserted. num2 counts these inserted
-                        // lines, so later LineIndex values are shifted down by that many.
+                        // previous line, a blank line is inserted. blankLines counts these
+                        // inserted lines, so later LineIndex values are shifted down by that many.
                         if (m_words[i].Top > top + height * 2)
                         {
-                            num2++;
-                            array[num + 1] = "";
+                            blankLines++;
+                            lines[slot + 1] = "";
                         }
                         top = 9999;
                         height = 0;
@@ -476,20 +470,20 @@ namespace ClassOCR
                     // The output slot is the engine's line index plus the blank lines inserted so
                     // far. The array holds 1000 slots, so indices beyond that throw and end up in
                     // the catch, which returns empty text.
-                    num = m_words[i].LineIndex + num2;
+                    slot = m_words[i].LineIndex + blankLines;
                     int blanks = m_words[i].Blanks;
                     // Blanks is the number of spaces the engine reports before the word. Zero
                     // joins the word to the previous one, and one or more spaces are reproduced
                     // exactly.
                     if (blanks == 0)
-                        array[num] += m_words[i].Text;
+                        lines[slot] += m_words[i].Text;
                     else if (blanks == 1)
-                        array[num] += " " + m_words[i].Text;
+                        lines[slot] += " " + m_words[i].Text;
                     else if (blanks > 1)
                     {
-                        StringBuilder examp = new StringBuilder("");
-                        examp.Append(' ', blanks);
-                        array[num] += examp.ToString() + m_words[i].Text;
+                        StringBuilder spaces = new StringBuilder("");
+                        spaces.Append(' ', blanks);
+                        lines[slot] += spaces.ToString() + m_words[i].Text;
                     }
 
                     lineNumber = m_words[i].LineIndex;
@@ -497,14 +491,13 @@ namespace ClassOCR
                     height = Math.Max(height, m_words[i].Bottom - m_words[i].Top);
                 }
 
-                // num ends as the slot of the last word, so lines are joined with CRLF up to and
-                // including that slot. Slots that were never filled join as empty lines.
-                int num3 = num;
-                string text = array[0];
+                // slot ends as the slot of the last word, so lines are joined with CRLF up to and
+                // including it. Slots that were never filled join as empty lines.
+                string text = lines[0];
 
-                for (int j = 1; j <= num3; j++)
+                for (int j = 1; j <= slot; j++)
                 {
-                    text = text + "\r\n" + array[j];
+                    text = text + "\r\n" + lines[j];
                 }
 
                 ocrtext = text;
@@ -513,14 +506,14 @@ namespace ClassOCR
                 // That message box blocks this callback until it is closed.
                 if (demoversion)
                 {
-                    string text2 = "********DEMO VERSION OCR BY WWW.OCRVENDOR.EXAMPLE*********";
-                    ocrtext = text2 + "\r\n" + ocrtext + "\r\n" + text2;
+                    string banner = "********DEMO VERSION OCR BY WWW.OCRVENDOR.EXAMPLE*********";
+                    ocrtext = banner + "\r\n" + ocrtext + "\r\n" + banner;
                     Interaction.MsgBox("This is a demo version for testing purposes only.  Do not use for commercial purposes.", MsgBoxStyle.OkOnly, "Demo Version");
                 }
 
                 written = true;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 ocrtext = "";
                 written = true;
@@ -624,7 +617,7 @@ namespace ClassOCR
                         rk.SetValue("OCRprogress", counter);
                     }
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
                     // Ignore registry errors
                 }

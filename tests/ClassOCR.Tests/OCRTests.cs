@@ -103,7 +103,7 @@ namespace ClassOCR.Tests
         static string Words(string text) => string.Join(" ", text.Split(new[] { ' ', '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries));
 
         [Fact]
-        public void C1_ReadsAPageOfAMultiPageTiffInsideTheDemoBanner()
+        public void ReadsAPageOfAMultiPageTiffInsideTheDemoBanner()
         {
             string file = Tiff(Page(("FIRST PAGE", 100)), Page(("INVOICE NUMBER 4711", 100), ("PAID IN FULL", 400)));
             var ocr = Reader(file, 2);
@@ -119,7 +119,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_ReadsAPixelRegionAnInchRegionAndTheBitmap()
+        public void ReadsAPixelRegionAnInchRegionAndTheBitmap()
         {
             string file = Tiff(Page(("LEFT WORDS", 100), ("LOWER TEXT", 600)));
             var ocr = Reader(file);
@@ -141,7 +141,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_ReadsARegionOfAPageWithoutResolution()
+        public void ReadsARegionOfAPageWithoutResolution()
         {
             resolution = 0;
             var ocr = Reader(Tiff(Page(("LOWER TEXT", 600))));
@@ -151,7 +151,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_WhitelistLimitsTheCharactersAndProgressReachesTheRegistry()
+        public void WhitelistLimitsTheCharactersAndProgressReachesTheRegistry()
         {
             var ocr = Reader("bitmap");
             // A copy made in code reports no resolution under Mono.
@@ -166,7 +166,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_ErrorPathsGiveTheirCodes()
+        public void ErrorPathsGiveTheirCodes()
         {
             Assert.Equal(-2001, Reader("").OCR_Read());
             Assert.Equal(-1010, Reader(Path.Combine(dir, "missing.tif")).OCR_Read());
@@ -186,7 +186,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_LanguageDataInTheProgramsTessdataFolderIsUsed()
+        public void LanguageDataInTheProgramsTessdataFolderIsUsed()
         {
             // As the viewer names it: the program's folder, a Windows separator, "tessdata".
             Directory.CreateDirectory(Path.Combine(dir, "tessdata"));
@@ -199,7 +199,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C2_C3_PagesAndErrors()
+        public void PagesAndErrors()
         {
             Assert.Equal(-1010, new OCR().GetPages(Path.Combine(dir, "missing.tif")));
             string single = Path.Combine(dir, "one.png");
@@ -213,7 +213,7 @@ namespace ClassOCR.Tests
         }
 
         [Fact]
-        public void C1_MadeUpRegistrationCodesLeaveTheDemoOrAreRefused()
+        public void MadeUpRegistrationCodesLeaveTheDemoOrAreRefused()
         {
             var ocr = Reader("bitmap");
             ocr.Sourcebitmap = Page(("DEMO CHECK", 100));

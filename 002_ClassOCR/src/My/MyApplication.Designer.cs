@@ -4,7 +4,7 @@ namespace ClassOCR.My
 	using System.CodeDom.Compiler;
 
 	/// <summary>
-	/// Ứng dụng này kế thừa từ <see cref="Microsoft.VisualBasic.ApplicationServices.ApplicationBase"/>.
+	/// This application inherits from <see cref="Microsoft.VisualBasic.ApplicationServices.ApplicationBase"/>.
 	/// </summary>
 	[GeneratedCode("MyTemplate", "8.0.0.0")]
 	[System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)]
