@@ -99,7 +99,6 @@ Public Class FormPages
 
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Dim ILB2 As Int32 = ListBox2.Items.Count
         ' The page order is copied out of the list before the save dialog opens, and
         ' rearrangepages works from this copy.
         ReDim pages_array(ListBox2.Items.Count - 1)
@@ -117,7 +116,7 @@ Public Class FormPages
         tempfile = ""
         ' Comparing paths case-insensitively, saving over the source file goes to a temp file
         ' first; the temp file replaces the original only after doc1 has been read and disposed.
-        If currentfilename.ToString.ToLower = savefilename.ToString.ToLower Then
+        If currentfilename.ToLower = savefilename.ToLower Then
             tempfile = System.IO.Path.GetTempFileName()
             savefilename_temp = tempfile
         End If
@@ -261,7 +260,6 @@ Public Class FormPages
 
             Try
                 sourcedoc2 = PDFFile.FromFile(currentfilename)
-                nrpages = sourcedoc2.PagesCount
                 nrpages = sourcedoc2.PagesCount
             Catch ex As Exception
                 MessageBox.Show("Cannot open file.  Only PDF files are supported.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -475,7 +473,7 @@ Public Class FormPages
         End If
     End Function
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+    Private Sub FormPages_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
         'save registry key
         'create company registry folder
 
@@ -503,7 +501,7 @@ Public Class FormPages
         productkey2.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
+    Private Sub ButtonView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
 
 
         ' Opens the source file, not the saved output, with the program registered for its

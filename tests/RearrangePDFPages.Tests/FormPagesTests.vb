@@ -58,12 +58,12 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P1_SelectingAFileListsItsPages()
+    Sub SelectingAFileListsItsPages()
         Assert.Equal("1,2,3,4", List())
     End Sub
 
     <Fact>
-    Sub P2_MovesDeleteAndRefresh()
+    Sub MovesDeleteAndRefresh()
         SelectOnly(0)
         Click(form, "Button3_Click")
         Assert.Equal("2,1,3,4", List())
@@ -80,7 +80,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P2_MoveToPositionEdgeCases()
+    Sub MoveToPositionEdgeCases()
         SelectOnly(0)
         Answer("?|OK")
         Click(form, "Button1_Click_1")
@@ -100,7 +100,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P3_SaveWritesTheListOrderWithoutDeletedPages()
+    Sub SaveWritesTheListOrderWithoutDeletedPages()
         SelectOnly(2)
         Answer("1|OK")
         Click(form, "Button1_Click_1")          ' 3,1,2,4
@@ -114,7 +114,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P3_SaveOverTheSourceGoesThroughATempFile()
+    Sub SaveOverTheSourceGoesThroughATempFile()
         SelectOnly(3)
         Click(form, "ButtonDeleteSelected_Click")
         Dim before As Integer = Directory.GetFiles(Path.GetTempPath()).Length
@@ -126,8 +126,8 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P4_ViewFileHandsTheFileToTheOpenerAndSavingOverItStillWorks()
-        Assert.Equal(source, Opened(dir, Sub() Click(form, "Button2_Click")))
+    Sub ViewFileHandsTheFileToTheOpenerAndSavingOverItStillWorks()
+        Assert.Equal(source, Opened(dir, Sub() Click(form, "ButtonView_Click")))
         SelectOnly(0)
         Click(form, "ButtonDeleteSelected_Click")
         Answer("Save", "Yes")
@@ -136,7 +136,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P1_AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
+    Sub AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
         ' Under the test runner the first argument is the test assembly, a file that exists.
         Using started As New RearrangePDFPages.FormPages
             started.Show()
@@ -151,7 +151,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P2_MovesWithNoPageSelectedDoNothing()
+    Sub MovesWithNoPageSelectedDoNothing()
         ListBox.ClearSelected()
         Click(form, "Button3_Click")
         Click(form, "Button1_Click_1")
@@ -160,7 +160,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P3_AfterReplacingTheSourceOKWaitsForTheFileAgain()
+    Sub AfterReplacingTheSourceOKWaitsForTheFileAgain()
         SelectOnly(0)
         Click(form, "Button3_Click")
         Answer("Save", "Yes")
@@ -170,7 +170,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P1_NonPdfFileGivesTheCodesMessage()
+    Sub NonPdfFileGivesTheCodesMessage()
         Dim text As String = Path.Combine(dir, "note.pdf")
         File.WriteAllText(text, "not a pdf")
         Answer("OK")
@@ -179,7 +179,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub P5_HelpShowsTheSteps()
+    Sub HelpShowsTheSteps()
         Answer("OK")
         Click(form, "ButtonHelp_Click")
         Assert.Contains("Select File", Seen(0))
