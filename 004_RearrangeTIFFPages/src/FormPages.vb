@@ -129,7 +129,7 @@ Public Class FormPages
         End If
     End Sub
 
-    'Rearrrange pages
+    'Rearrange pages
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Dim i As Integer
         Dim result As Boolean
@@ -181,7 +181,7 @@ Public Class FormPages
         ' Paths are compared case-insensitively. Writing into the file being read would corrupt
         ' it, so output goes to a new temp file that replaces the target only after all pages are
         ' written.
-        If currentfilename.ToString.ToLower = savefilename.ToString.ToLower Then
+        If currentfilename.ToLower = savefilename.ToLower Then
             tempfile = Path.GetTempFileName()
             savefilename_temp = tempfile
         End If
@@ -246,7 +246,7 @@ Public Class FormPages
         loading = False
     End Sub
 
-    Private Sub ButtonSelectRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRefresh.Click
+    Private Sub ButtonRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRefresh.Click
 
         Dim n As Integer
         ' Restores original order 1..n, clearing every move, every " DEL" mark and every rotation.
@@ -718,8 +718,6 @@ Public Class FormPages
         Dim tifdata As TiffData
         Dim result As Integer
         Dim comp As Integer
-        Dim b As Byte()
-        Dim c As Integer
         Dim xdpi, ydpi As Integer
         Dim hcopy
 
@@ -1066,33 +1064,33 @@ Public Class FormPages
     End Function
 
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub FormPages_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
 
-        Dim RegKey2 As RegistryKey
-        Dim SubKey2 As RegistryKey
-        Dim NewSubKey2 As RegistryKey
+        Dim RegKey As RegistryKey
+        Dim SubKey As RegistryKey
+        Dim NewSubKey As RegistryKey
 
 
         ' CreateSubKey opens the key if it already exists, so the path exists for the OpenSubKey
         ' below.
-        RegKey2 = Registry.CurrentUser.OpenSubKey("SOFTWARE", True)
+        RegKey = Registry.CurrentUser.OpenSubKey("SOFTWARE", True)
 
-        SubKey2 = RegKey2.CreateSubKey("Daldanor Inc")
-        NewSubKey2 = SubKey2.CreateSubKey("RearrangeTIFFPages")
+        SubKey = RegKey.CreateSubKey("Daldanor Inc")
+        NewSubKey = SubKey.CreateSubKey("RearrangeTIFFPages")
 
-        RegKey2.Close()
-        SubKey2.Close()
-        NewSubKey2.Close()
+        RegKey.Close()
+        SubKey.Close()
+        NewSubKey.Close()
 
 
-        RegKey2 = Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\RearrangeTIFFPages", True)
+        RegKey = Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\RearrangeTIFFPages", True)
 
         'Set the value.
-        RegKey2.SetValue("ApplicationPath", Application.ExecutablePath)
+        RegKey.SetValue("ApplicationPath", Application.ExecutablePath)
 
 
-        RegKey2.Close()
+        RegKey.Close()
 
 
     End Sub

@@ -59,13 +59,13 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T1_SelectingAFileListsItsPages()
+    Sub SelectingAFileListsItsPages()
         Assert.Equal("1,2,3", List())
         Assert.Equal(3, ListBox.SelectedItems.Count)
     End Sub
 
     <Fact>
-    Sub T2_PreviewShowsThePageAndZooms()
+    Sub PreviewShowsThePageAndZooms()
         SelectOnly(1)
         Dim box As PictureBox = GetField(form, "PictureBox1")
         Assert.NotNull(box.Image)
@@ -77,7 +77,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T3_T5_SaveWritesRotatedReorderedPagesKeepingCompressionAndResolution()
+    Sub SaveWritesRotatedReorderedPagesKeepingCompressionAndResolution()
         SelectOnly(0)
         Click(form, "ClockwiseToolStripMenuItem_Click")
         Click(form, "Button3_Click")                      ' 2,1,3
@@ -92,7 +92,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T4_ButtonsTwentyPixelsHighShowTheirCaptions()
+    Sub ButtonsTwentyPixelsHighShowTheirCaptions()
         For Each name As String In {"ButtonRefresh", "ButtonDeleteSelected"}
             Dim button As Button = GetField(form, name)
             Using shot As New Bitmap(button.Width, button.Height)
@@ -109,7 +109,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T3_PreviewShowsThePageWithItsOwnRotationOnly()
+    Sub PreviewShowsThePageWithItsOwnRotationOnly()
         Dim box As PictureBox = GetField(form, "PictureBox1")
         SelectOnly(1)                                     ' 100x60
         Click(form, "ClockwiseToolStripMenuItem_Click")
@@ -124,7 +124,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T3_RotatedPageSwapsItsResolution()
+    Sub RotatedPageSwapsItsResolution()
         Dim img As imgdes
         allocimage(img, 50, 40, 8)
         tiffsetxyresolution(100, 200, 2)
@@ -141,7 +141,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T4_MovesAndDeleteMarks()
+    Sub MovesAndDeleteMarks()
         SelectOnly(0)
         Click(form, "Button3_Click")
         Assert.Equal("2,1,3", List())
@@ -162,12 +162,12 @@ Public Class FormPagesTests
         Answer("0|OK")
         Click(form, "Button1_Click_1")
         Assert.Equal("1,3,2", List())
-        Click(form, "ButtonSelectRefresh_Click")
+        Click(form, "ButtonRefresh_Click")
         Assert.Equal("1,2,3", List())
     End Sub
 
     <Fact>
-    Sub T5_SaveOverTheSourceGoesThroughATempFile()
+    Sub SaveOverTheSourceGoesThroughATempFile()
         Dim before As Integer = Directory.GetFiles(Path.GetTempPath()).Length
         SelectOnly(2)
         Click(form, "ButtonDelete_Click")
@@ -180,7 +180,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T1_AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
+    Sub AFileOnTheCommandLineIsKeptForLoadingAndACancelledSelectionKeepsTheFile()
         ' Under the test runner the first argument is the test assembly, a file that exists.
         Using started As New RearrangeTIFFPages.FormPages
             started.Show()
@@ -196,7 +196,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T4_MovesAndDeleteNeedOneSelectedPage()
+    Sub MovesAndDeleteNeedOneSelectedPage()
         ListBox.SetSelected(0, True)
         ListBox.SetSelected(1, True)
         Click(form, "ListBox2_Click1")
@@ -210,7 +210,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T5_AfterSavingOverTheSourceTheListIsTheNewFile()
+    Sub AfterSavingOverTheSourceTheListIsTheNewFile()
         SelectOnly(0)
         Click(form, "ClockwiseToolStripMenuItem_Click")
         Click(form, "Button3_Click")                      ' 2,1,3
@@ -226,7 +226,7 @@ Public Class FormPagesTests
     End Sub
 
     <Fact>
-    Sub T6_HelpShowsTheSteps()
+    Sub HelpShowsTheSteps()
         Answer("OK")
         Click(form, "ButtonHelp_Click")
         Assert.Contains("Select File", Seen(0))
