@@ -1,4 +1,0 @@
-Partial Class FormSetup
-    Inherits System.Windows.Forms.Form
-
-End Class
