@@ -16,7 +16,7 @@ Public Class FormDBlookup
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
+    Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
         ' An empty Tag keeps the dialog open. A click on a column header also empties it.
         If Me.Tag = "" Then
             MessageBox.Show("You have not selected the record.", "No Record Selected", MessageBoxButtons.OK, MessageBoxIcon.Warning)

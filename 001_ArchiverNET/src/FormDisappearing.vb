@@ -13,7 +13,7 @@ Public Class FormDemo
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormDemo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LinkLabel1.Text = url
         Label1.Text = "This is a DEMO version.  At your earliest convenience, please purchase a license or un-install the program."

@@ -18,12 +18,12 @@ Public Class FormScanLite
     Public newfilename As String
     Public currentfilename As String
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormScanLite_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing the form always closes the TWAIN data source, whichever way the form is closed.
         VSTwain1.CloseDataSource()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormScanLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim licensing As Vintasoft.Twain.TwainGlobalSettings = New Vintasoft.Twain.TwainGlobalSettings()
         Dim licenseKey As String = "YOUR_LICENSE_KEY"
         licensing.Register("Sample Company", "scanuser@example.com", licenseKey)
@@ -508,7 +508,7 @@ Public Class FormScanLite
         Me.Close()
     End Sub
 
-    Private Sub Form1_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles MyBase.MouseWheel
+    Private Sub FormScanLite_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles MyBase.MouseWheel
 
     End Sub
 

@@ -173,7 +173,7 @@ Partial Public Class FormSetup
     ''' Handles the PDF viewer browse button. A picked file enables and ticks the encapsulation box,
     ''' so it is saved without the trailing space.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPDFViewer.Click
+    Private Sub ButtonPDFViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPDFViewer.Click
         OpenFileDialog1.Filter = "Executable File (*.exe)|*.exe|All Files (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 0
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then

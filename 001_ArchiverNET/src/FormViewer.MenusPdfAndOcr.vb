@@ -112,7 +112,7 @@ Partial Public Class FormViewer
         End If
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub FormViewer_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         resizewindow(1)
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class FormViewer
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Form1_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub FormViewer_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' This will give the frmMDI an opportunity to paint itself
         ' before this form is activated and brought to the fore.
         Try
@@ -42,7 +42,7 @@ Partial Public Class FormViewer
     Public Sub closeapplication()
         Try
             Dim regkey1 As Microsoft.Win32.RegistryKey
-            ' Relies on the key created in Form1_Load. If it is missing, OpenSubKey returns
+            ' Relies on the key created in FormViewer_Load. If it is missing, OpenSubKey returns
             ' Nothing and the Catch reports the error.
             regkey1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\Archiver", True)
             regkey1.SetValue("ViewerSizeMode", frmViewer.displaysize)
@@ -87,7 +87,7 @@ Partial Public Class FormViewer
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormViewer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.Text = "Image Viewer"
             Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
@@ -441,7 +441,7 @@ Partial Public Class FormViewer
             frmMDI.ToolStripStatusLabelFile.Text = currentfile
             ' Shown 1-based. p 0 of 7 reads "Page 1 of 7 Page(s)".
             frmMDI.ToolStripStatusLabelPage.Text = "Page " & p + 1 & " of " & nrpages & " Page(s)"
-            ' Cached so Form1_Activate can restore the MDI status labels when this window is
+            ' Cached so FormViewer_Activated can restore the MDI status labels when this window is
             ' activated again.
             statusbartext(2) = frmMDI.ToolStripStatusLabelFile.Text
             statusbartext(1) = frmMDI.ToolStripStatusLabelPage.Text

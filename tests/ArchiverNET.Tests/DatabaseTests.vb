@@ -58,7 +58,7 @@ Public Class DatabaseTests
     End Function
 
     <Fact>
-    Sub A2_AFirstOpenPicksTheTableAndWritesTheSpecification()
+    Sub AFirstOpenPicksTheTableAndWritesTheSpecification()
         Answer("OK")
         OpenDatabase("", docs)
         Assert.Contains("Select a Table", Seen(0))
@@ -106,7 +106,7 @@ Public Class DatabaseTests
     End Function
 
     <Fact>
-    Sub A5_A6_ArchiveADocumentThenFindIt()
+    Sub ArchiveADocumentThenFindIt()
         FieldSettings(2, "Default", "[BASENAME]", "Uppercase", True)
         Answer("OK")
         OpenDatabase("", docs)
@@ -165,7 +165,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A3_AliasAndRemoveMoveTheSpecificationFiles()
+    Sub AliasAndRemoveMoveTheSpecificationFiles()
         Answer("OK")
         OpenDatabase("", docs)
         FieldSettings(2, "Default", "x")
@@ -191,7 +191,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A4_SetupKeepsAFieldDefaultAndTheFieldOrder()
+    Sub SetupKeepsAFieldDefaultAndTheFieldOrder()
         Answer("OK")
         OpenDatabase("", docs)
         SetG("drives", Environment.GetLogicalDrives())
@@ -241,7 +241,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A2_AUdlLinkNamesTheFileAndMoreThan200RecordsGiveTheDemoNotice()
+    Sub AUdlLinkNamesTheFileAndMoreThan200RecordsGiveTheDemoNotice()
         For i As Integer = 1 To 200
             Run(docs, "INSERT INTO DOCS (TITLE, FILEPATH) VALUES ('t', 'f')")
         Next
@@ -261,7 +261,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A2_APasswordMarkedInTheSpecificationIsAskedFor()
+    Sub APasswordMarkedInTheSpecificationIsAskedFor()
         Dim spec As String = Path.Combine(specs, "secured.db.xml")
         Dim h As New Hashtable From {{"ConnectionString", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & docs & ";Jet OLEDB:Database Password=[Password]"}, {"Table", "DOCS"}, {"Imagefield", 2}, {"Imagefile", "FILEPATH"}}
         Using fs As New FileStream(spec, FileMode.Create)
@@ -275,7 +275,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A2_ATableWithoutKeyOrFileFieldOpensForQueryAfterAsking()
+    Sub ATableWithoutKeyOrFileFieldOpensForQueryAfterAsking()
         Answer("NOTES|OK", "Yes", "OK", "NOTE|OK")
         OpenDatabase("", docs)
         Assert.Contains("Primary Key", Seen(1))
@@ -286,7 +286,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A5_EntryBoxesFollowTheFieldSettingsAndAFailedPostIsLogged()
+    Sub EntryBoxesFollowTheFieldSettingsAndAFailedPostIsLogged()
         Dim popup As String = Path.Combine(dir, "titles.txt")
         File.WriteAllLines(popup, {"zeta", "alpha"})
         FieldSettings(2, "Popup", popup, "Sorted", True)
@@ -324,7 +324,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A4_A5_SetupAndTheLookupGiveTheProgramBackWhenTheyEnd()
+    Sub SetupAndTheLookupGiveTheProgramBackWhenTheyEnd()
         FieldSettings(2, "DBImportConnectionString", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & docs, "DBImportSQL", "SELECT TITLE FROM DOCS")
         Answer("OK")
         OpenDatabase("", docs)
@@ -369,7 +369,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Sub A4_SetupFilesThatCannotBeWrittenAreReported()
+    Sub SetupFilesThatCannotBeWrittenAreReported()
         Answer("OK")
         OpenDatabase("", docs)
         SetG("drives", Environment.GetLogicalDrives())

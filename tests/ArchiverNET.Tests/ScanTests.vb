@@ -22,7 +22,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Sub A17_ScanToTiffAppendsPagesAndOpens()
+    Sub ScanToTiffAppendsPagesAndOpens()
         Dim output As String = Path.Combine(dir, "scan.tif")
         Answer(output & "|Save")
         Click(scan, "ButtonScan_Click")
@@ -37,7 +37,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Sub A17_ScanToPngNumbersItsFiles()
+    Sub ScanToPngNumbersItsFiles()
         Dim output As String = Path.Combine(dir, "scan.png")
         Answer(output & "|Save")
         Click(scan, "ButtonScan_Click")
@@ -46,7 +46,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Sub A17_AOneBitPageScannedKeepsItsPixels()
+    Sub AOneBitPageScannedKeepsItsPixels()
         ' The feeder's only page: 1 bit, 1700 pixels wide (8.5 inches at 200 dpi), a black band
         ' over white.
         Dim onebit As New Bitmap(1700, 200, Imaging.PixelFormat.Format1bppIndexed)
@@ -79,7 +79,7 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Sub A17_NoFeederIsReported()
+    Sub NoFeederIsReported()
         Environment.SetEnvironmentVariable("ARCHIVER_SCANNER_FEEDER", Path.Combine(dir, "none"))
         Answer("OK")
         Click(scan, "ButtonScan_Click")

@@ -27,7 +27,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub A1_StartReadsTheSettingsThatSetupWrites()
+    Sub StartReadsTheSettingsThatSetupWrites()
         Using w As New Resources.ResXResourceWriter(setup1)
             w.AddResource("TIFFpriority", True)
             w.AddResource("App2LaunchA", "/usr/bin/xdg-open")

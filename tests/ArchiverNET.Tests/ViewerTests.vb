@@ -34,7 +34,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_PagingStaysWithinTheFile()
+    Sub PagingStaysWithinTheFile()
         Assert.Equal(3, GetField(viewer, "nrpages"))
         Menu("ToolStripButtonNext")
         Assert.Equal(1, CurrentPage())
@@ -52,7 +52,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_RotationSwapsTheSidesAndSizeModesScale()
+    Sub RotationSwapsTheSidesAndSizeModesScale()
         Dim picture As PictureBox = GetField(viewer, "PictureBox2")
         Menu("ToolStripButtonActual")
         Dim actual As Size = picture.Size
@@ -78,7 +78,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A10_SaveARangeOfPagesKeepsTheirCompressionAndResolution()
+    Sub SaveARangeOfPagesKeepsTheirCompressionAndResolution()
         Dim output As String = Path.Combine(dir, "range.tif")
         ' The TIFF library last wrote a 300-dpi page (a scan, say).
         tiffsetxyresolution(300, 300, 2)
@@ -96,7 +96,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A11_ConvertAllPagesToAnEncryptedPdf()
+    Sub ConvertAllPagesToAnEncryptedPdf()
         Dim pdf As String = Path.Combine(dir, "out.pdf")
         Dim dialog As SaveFileDialog = GetField(viewer, "SaveFileDialog3")
         dialog.FilterIndex = 2
@@ -110,7 +110,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A12_CropOfA1BitPageStays1BitAndSavesAsATiffSection()
+    Sub CropOfA1BitPageStays1BitAndSavesAsATiffSection()
         SetField(viewer, "rect", New Rectangle(0, 0, 200, 100))
         SetField(viewer, "lastMousex", 200)
         SetField(viewer, "lastMouseY", 100)
@@ -130,7 +130,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A13_PostOcrTextOfTheSelectionIntoTheField()
+    Sub PostOcrTextOfTheSelectionIntoTheField()
         Menu("ToolStripButtonActual")
         SetField(viewer, "rect", New Rectangle(0, 0, 500, 200))
         SetField(viewer, "lastMousex", 500)
@@ -147,7 +147,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A14_CopyThePageAndTheFileName()
+    Sub CopyThePageAndTheFileName()
         Clipboard.Clear()
         Dim edit As ToolStripMenuItem = GetField(viewer, "EditToolStripMenuItem")
         edit.ShowDropDown()
@@ -170,7 +170,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A15_NotesBesideTheFileAreShownAndSaved()
+    Sub NotesBesideTheFileAreShownAndSaved()
         Dim notes As String = Path.ChangeExtension(tif, ".txt")
         File.WriteAllText(notes, "old note")
         DatabaseTests.SetG("postitactive", True)
@@ -184,7 +184,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A16_LaunchProgramWithTheFileArgument()
+    Sub LaunchProgramWithTheFileArgument()
         Dim copy As String = Path.Combine(dir, "copy.tif")
         DatabaseTests.SetG("App2LaunchA", "/bin/cp")
         DatabaseTests.SetG("customargA", """[f]"" " & copy)
@@ -197,7 +197,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A18_PdfFilesOpenInThePdfViewer()
+    Sub PdfFilesOpenInThePdfViewer()
         Dim pdf As String = Path.Combine(dir, "doc.pdf")
         Using doc As New PdfSharp.Pdf.PdfDocument
             doc.AddPage()
@@ -210,7 +210,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A19_MadeUpRegistrationCodesLeaveTheDemo()
+    Sub MadeUpRegistrationCodesLeaveTheDemo()
         ' Cut short by a dash, too short for the number check, and failing only characters 8-11.
         For Each code As String In {"ABCDEFGH1234567890123456", "7Q3K-99XA-4L2M-ZZ81", "ABCDEFGHIJKLMNOP", "ABCDEFGH0000137000000113"}
             Answer(code & "|OK", "OK", "OK")
@@ -222,7 +222,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A20_RearrangeTiffPagesStartsWithTheFile()
+    Sub RearrangeTiffPagesStartsWithTheFile()
         Dim program As String = Path.Combine(dir, "rearrange.sh")
         Dim marker As String = Path.Combine(dir, "started.txt")
         File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & marker & """" & vbLf)
@@ -240,7 +240,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A21_AboutAndHelp()
+    Sub AboutAndHelp()
         Answer("OK")
         Menu("AboutToolStripMenuItem")
         Assert.Contains(CStr(StartTests.G("applicationname")), Seen(0))
@@ -250,7 +250,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A12_BarcodeInTheSelectionIsPostedIntoTheField()
+    Sub BarcodeInTheSelectionIsPostedIntoTheField()
         Dim writer As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.CODE_128}
         writer.Options.Width = 500
         writer.Options.Height = 150
@@ -274,7 +274,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_AThumbnailOpensThePageItShowsFromAnyStart()
+    Sub AThumbnailOpensThePageItShowsFromAnyStart()
         Dim five As String = Path.Combine(dir, "five.tif")
         WriteTiff(five, 84, Page("ONE"), Page("TWO"), Page("THREE"), Page("FOUR"), Page("FIVE"))
         viewer.openfile2(five)
@@ -292,7 +292,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_EachThumbnailOfAMultiFrameGifShowsItsOwnFrame()
+    Sub EachThumbnailOfAMultiFrameGifShowsItsOwnFrame()
         ' An 8x8 GIF of two frames, black then white; each pixel is coded as Clear, colour (3 bits).
         Dim gif As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("GIF89a"))
         gif.AddRange({8, 0, 8, 0, &H80, 0, 0, 0, 0, 0, 255, 255, 255})
@@ -321,7 +321,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_AJpegOpensAndAnUnreadableFileLeavesNoBrokenPage()
+    Sub AJpegOpensAndAnUnreadableFileLeavesNoBrokenPage()
         Dim jpeg As String = Path.Combine(dir, "photo.jpeg")
         Page("JPEG PAGE").Save(jpeg, Imaging.ImageFormat.Jpeg)
         viewer.openfile2(jpeg)
@@ -338,7 +338,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A12_AClickWithoutADragSelectsNothingAndAFailedCropIsReported()
+    Sub AClickWithoutADragSelectsNothingAndAFailedCropIsReported()
         Menu("ToolStripButtonActual")
         Dim picture As PictureBox = GetField(viewer, "PictureBox2")
         DatabaseTests.SetG("op_action", "")
@@ -356,7 +356,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Sub A9_A10_A11_PagesWithoutResolutionOrNotFromATiff()
+    Sub PagesWithoutResolutionOrNotFromATiff()
         ' No resolution tags: opened at 100 dpi.
         Dim plain As String = Path.Combine(dir, "plain.tif")
         Tiffs.Resolution = 0
