@@ -271,7 +271,6 @@ Module General
                 Dim registry_key As Microsoft.Win32.RegistryKey
                 registry_key = Registry.CurrentUser.OpenSubKey("Software\Daldanor Inc\Archiver", True)
                 If File.Exists(xml) = True Then File.Delete(xml)
-                If File.Exists(xml) = True Then File.Delete(xml)
                 registry_key.SetValue("LastDB", "")
                 registry_key.Close()
                 End
@@ -508,10 +507,10 @@ Module General
             ' ignored so the open still completes.
             Try
                 If IO.Directory.Exists(temp_pending_folder) = True Then
-                    Dim xxx As String() = IO.Directory.GetFiles(temp_pending_folder)
+                    Dim pendingfiles As String() = IO.Directory.GetFiles(temp_pending_folder)
                     Dim iz As Integer
-                    For iz = 0 To xxx.GetUpperBound(0)
-                        File.Delete(xxx(iz))
+                    For iz = 0 To pendingfiles.GetUpperBound(0)
+                        File.Delete(pendingfiles(iz))
                     Next
                 End If
             Catch k As Exception
