@@ -282,12 +282,17 @@ Partial Public Class FormViewer
 
     Sub PastefromClipboard()
         Dim data As IDataObject
-        ' A clipboard that hands no image back (Mono's, for an image the program put there) leaves
-        ' the page shown.
-        If Clipboard.GetImage() Is Nothing Then
+        ' A clipboard that hands no image back (Mono's, for an image the program put there) or fails
+        ' to read one (Mono's, for another program's image) leaves the page shown.
+        Try
+            If Clipboard.GetImage() Is Nothing Then
+                MessageBox.Show("Cannot open image in Clipboard?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+        Catch ex As Exception
             MessageBox.Show("Cannot open image in Clipboard?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        End If
+        End Try
         Me.Cursor = Cursors.WaitCursor
         ' An empty currentfile marks an image with no file behind it.
         currentfile = ""
